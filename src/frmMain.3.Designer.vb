@@ -1,0 +1,55 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents MenuOption7 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MenuVisual8 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContextMenuStrip2 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents MenuForm6 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuHelp3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator12 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btnMute As System.Windows.Forms.Button
+    Friend WithEvents MenuFile4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DriveListBox As System.Windows.Forms.ComboBox
+    Friend WithEvents MenuOpen4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MenuItem6 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MenuOption99 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuSubOption1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MenuItem7 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuFile5 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuFile6 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator17 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSplitButton2 As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents MenuReload1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator10 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MenuReload2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator25 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MenuItem8 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator26 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btnPlayOp As System.Windows.Forms.Button
+    Friend WithEvents ContextMenuStrip1 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ToolStripSeparator27 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MenuPlayOp1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuPlayOp2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuPlayOp1_1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuPlayOp2_1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuPlayOp2_4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuPlayBank0 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuPlayBank1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuPlayBank2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuPlayBank3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuPlayBank4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator29 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MenuPlayBank255 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator30 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MenuPlayBank254 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuPlayBank253 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuPlayOp2_5 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Timer3 As System.Windows.Forms.Timer
+    Friend WithEvents MenuOption3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuSubOption2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem9 As System.Windows.Forms.ToolStripMenuItem
+End Class
