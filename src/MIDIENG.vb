@@ -10,7 +10,7 @@ Module MIDIENG
 	Private Const DebugFlag As Short = 0
 	Private Const MIDI_MAPPER As Short = -1
 	Structure MIDIHDR
-		Dim lpData As Integer
+		Dim lpData As Long
 		Dim dwBufferLength As Integer
 		Dim dwBytesRecorded As Integer
 		Dim dwUser As Integer
@@ -345,7 +345,7 @@ L2:
 
 							tmpPtr = Runtime.InteropServices.Marshal.AllocHGlobal(tmpLen)
 							Runtime.InteropServices.Marshal.Copy(bytSysEx, 0, tmpPtr, tmpLen)
-							mHDR.lpData = tmpPtr.ToInt32
+							mHDR.lpData = tmpPtr.ToInt64
 							mHDR.dwBufferLength = tmpLen
 							mHDR.dwFlags = 0
 							mHDR.dwBytesRecorded = 0
@@ -610,7 +610,7 @@ L5:
 				Dim tmpLen As Short = 7
 				Dim tmpPtr = Runtime.InteropServices.Marshal.AllocHGlobal(tmpLen)
 				Runtime.InteropServices.Marshal.Copy(bytSysEx, 0, tmpPtr, tmpLen)
-				mHDR.lpData = tmpPtr.ToInt32
+				mHDR.lpData = tmpPtr.ToInt64
 				mHDR.dwBufferLength = tmpLen
 				mHDR.dwFlags = 0
 				mHDR.dwBytesRecorded = 0
@@ -650,7 +650,7 @@ L5:
 				Dim tmpLen As Short = 7
 				Dim tmpPtr = Runtime.InteropServices.Marshal.AllocHGlobal(tmpLen)
 				Runtime.InteropServices.Marshal.Copy(bytSysEx, 0, tmpPtr, tmpLen)
-				mHDR.lpData = tmpPtr.ToInt32
+				mHDR.lpData = tmpPtr.ToInt64
 				mHDR.dwBufferLength = tmpLen
 				mHDR.dwFlags = 0
 				mHDR.dwBytesRecorded = 0

@@ -43,9 +43,9 @@ Module Module1
         GetSongTotal = "Total: " & CStr(SONGMAX + 1) & "曲／Total Time: " & CnvTime2(temp)
     End Function
     ''' <summary>
-    ''' Returns the text from the last backslash on, keeping the backslash, e.g. "C:\a\b.mid" gives
+    ''' Returns the text from the last backslash or slash on, keeping it, e.g. "C:\a\b.mid" gives
     ''' "\b.mid". Only positions before the last character are searched, and a name with no
-    ''' backslash there gives "".
+    ''' backslash or slash there gives "".
     ''' </summary>
     Public Function GetFile(ByRef S As String) As String
     '   ファイル名だけ取り出し
@@ -54,7 +54,7 @@ Module Module1
         If S = "" Then Exit Function
         cnt = 1
         Do
-            If (Mid(S, S.Length - cnt, 1) = "\") Then
+            If (Mid(S, S.Length - cnt, 1) = "\" Or Mid(S, S.Length - cnt, 1) = "/") Then
                 Exit Do
             End If
             cnt = cnt + 1
@@ -66,8 +66,8 @@ Module Module1
         GetFile = Mid(S, S.Length - cnt)
     End Function
     ''' <summary>
-    ''' Returns the text before the last backslash, without it, e.g. "C:\a\b.mid" gives "C:\a". A
-    ''' name with no backslash gives "".
+    ''' Returns the text before the last backslash or slash, without it, e.g. "C:\a\b.mid" gives
+    ''' "C:\a". A name with no backslash or slash gives "".
     ''' </summary>
     Public Function GetPath(ByRef S As String) As String
     '   フルパス名からpathのみ取り出し
@@ -76,7 +76,7 @@ Module Module1
         If S = "" Then Exit Function
         cnt = 1
         Do
-            If (Mid(S, S.Length - cnt, 1) = "\") Then
+            If (Mid(S, S.Length - cnt, 1) = "\" Or Mid(S, S.Length - cnt, 1) = "/") Then
                 Exit Do
             End If
             cnt = cnt + 1
@@ -301,6 +301,18 @@ Module Module1
     Public FBP_VER As APPVER                'バージョンアップ用
 
     Public OldFileName As String
+
+    'SONGMODE の値（ListLoad_Format4 の音源名と同じ）
+    Public Const MODE_WAV As Integer = 0
+    Public Const MODE_WAV2 As Integer = 1
+    Public Const MODE_OGG As Integer = 2
+    Public Const MODE_DEC As Integer = 3
+    Public Const MODE_MOV As Integer = 5
+    Public Const MODE_PCM As Integer = 9
+    Public Const MODE_PCM2 As Integer = 10
+    Public Const MODE_OGG2 As Integer = 12
+    Public Const MODE_MIDI As Integer = 16
+    Public Const MODE_CD As Integer = 32
 
     Public Structure SONG
         Dim SONGMODE As Integer         'MIDI 16:VBMIDI 8:CD 4:MP3 2:WAV 1:OGG

@@ -143,6 +143,8 @@ ErrorHandler:
             Return 255
         End If
         LastDir = GetPath(fname)
+        SONGMAX += 1S
+        ReDim Preserve SONGDATA(SONGMAX)
         ' Only the last three characters are compared, uppercased, so ".wav" and ".WAV" match
         ' alike.
         Select Case StrConv(VBRight(fname, 3), vbUpperCase)
@@ -154,7 +156,6 @@ ErrorHandler:
                 SONGDATA(SONGMAX) = SONGTEMP
         End Select
         ListPlus(SONGMAX)
-        SONGMAX += 1S
         Return retval
     End Function
 

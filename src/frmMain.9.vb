@@ -472,14 +472,14 @@ Partial Public Class frmMain
                         If NOWSONG.SONGFLAG = 0 And NOWSONG.SONGSTART < c And kirikae > c And gd = 0 Then
                             pp = Pens.White
                         End If
-                        g.DrawLine(pp, rt * c, 3, rt * c, 7)
+                        g.DrawLine(pp, CInt(rt * c), 3, CInt(rt * c), 7)
                     End If
                     If (c Mod 60 = 0 And kirikae2 = 30) Or (c Mod 30 = 0 And kirikae2 = 10) Or (c Mod 10 = 0 And kirikae2 = 5) Or (c Mod 5 = 0 And kirikae2 = 1) Then
                         pp = Pens.Black
                         If NOWSONG.SONGFLAG = 0 And NOWSONG.SONGSTART < c And kirikae > c And gd = 0 Then
                             pp = Pens.White
                         End If
-                        g.DrawLine(pp, rt * c, 1, rt * c, 9)
+                        g.DrawLine(pp, CInt(rt * c), 1, CInt(rt * c), 9)
                     End If
                     If (c Mod 300 = 0 And kirikae2 = 30) Or (c Mod 60 = 0 And kirikae2 = 10) Or (c Mod 60 = 0 And kirikae2 = 5) Or (c Mod 10 = 0 And kirikae2 = 1) Then
                         pp = Pens.Black

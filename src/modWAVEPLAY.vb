@@ -28,7 +28,7 @@ Module modWAVEPLAY
         Dim bytes(4) As Byte
 
         On Error GoTo ErrL
-        fname = StrConv(NOWSONG.SONGFILE, vbUpperCase)
+        fname = NOWSONG.SONGFILE
         Select Case NOWSONG.SONGMODE
             Case 0
 
@@ -71,7 +71,7 @@ Module modWAVEPLAY
                 OldWaveFile = NOWSONG.SONGFILE
             Case 1
             Case 2
-                If InStr(fname, "OGG") = 0 Then WAVE_cmdOpen = 254 : Exit Function
+                If InStr(StrConv(fname, vbUpperCase), "OGG") = 0 Then WAVE_cmdOpen = 254 : Exit Function
                 If OP_OggEng = 1 Then
                     fname = WAVE_EXTEND2(NOWSONG.SONGFILE, NOWSONG.SONGTIME)
                     If fname = "OM" Then GoTo ErrL245
