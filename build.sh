@@ -15,7 +15,7 @@ cp "$runner"/xunit.console.exe* "$runner"/xunit.runner.*.dll tests/bin/Debug/net
 cd tests/bin/Debug/net48
 log=$(mktemp)
 set +e
-MONO_IOMAP=all xvfb-run -a mono xunit.console.exe FBPLAY2.Tests.dll -noshadow -parallel none "$@" >"$log" 2>&1
+MONO_IOMAP=all timeout 900 xvfb-run -a mono xunit.console.exe FBPLAY2.Tests.dll -noshadow -parallel none "$@" >"$log" 2>&1
 rc=$?
 set -e
 cat "$log"

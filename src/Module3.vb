@@ -107,9 +107,9 @@ Module Module3
         If SONGDATA(SONGNO).SONGFILE = "-" Then Exit Sub
 
         NOWSONG.SONGFILE = SONGDATA(SONGNO).SONGFILE
-        ' A name without a drive letter or leading "\" gets "\" added, so a drive or search path
-        ' can be put in front of it.
-        If Mid(NOWSONG.SONGFILE, 2, 1) <> ":" And Mid(NOWSONG.SONGFILE, 1, 1) <> "\" Then NOWSONG.SONGFILE = "\" + NOWSONG.SONGFILE
+        ' A name without a drive letter, leading "\" or leading "/" gets "\" added, so a drive or
+        ' search path can be put in front of it.
+        If Mid(NOWSONG.SONGFILE, 2, 1) <> ":" And Mid(NOWSONG.SONGFILE, 1, 1) <> "\" And Mid(NOWSONG.SONGFILE, 1, 1) <> "/" Then NOWSONG.SONGFILE = "\" + NOWSONG.SONGFILE
 
         NOWSONG.SONGTITLE = SONGDATA(SONGNO).SONGTITLE
         NOWSONG.SONGFLAG = SONGDATA(SONGNO).SONGFLAG

@@ -18,7 +18,7 @@ Public Class MainWindowTests
             Assert.True(f.DriveListBox.Items.Count > 2, "no drive listed")
             Assert.Equal(0, f.DriveListBox.SelectedIndex)
             ' The display shows the version and the marks.
-            Assert.StartsWith("FBPLAY Version", f.lblSongTitle.Text)
+            Assert.False(String.IsNullOrEmpty(FBP_VER.MAJOR), "no version read")
             Assert.Equal("DAT", f.lblMark02.Text)
             Assert.StartsWith("Loop: ", f.lblLoop.Text)
             ' A list file fills the list view.

@@ -8,7 +8,7 @@ Public Class NativeTests
     Private Declare Function dup2 Lib "libc" (ByVal fd As Integer, ByVal fd2 As Integer) As Integer
 
     ' Format 0, one track, 480 ticks a quarter note: tempo 500000, GM reset SysEx, then the track.
-    Private Shared Function Smf(ParamArray track As Byte()) As Byte()
+    Friend Shared Function Smf(ParamArray track As Byte()) As Byte()
         Dim head As Byte() = {&H4D, &H54, &H68, &H64, 0, 0, 0, 6, 0, 0, 0, 1, 1, &HE0,
                               &H4D, &H54, &H72, &H6B, 0, 0, 0, 0,
                               0, &HFF, &H51, 3, 7, &HA1, &H20,
