@@ -46,27 +46,6 @@ Public Class DialogTests
     End Sub
 
     <Fact>
-    Public Sub Colum_OK_StoresTickedFileNameColumnAndLanguage()
-        Using dlg As New frmColum()
-            dlg.Show()
-            ' The boxes start from the stored settings.
-            Assert.False(dlg.chkColum2.Checked)
-            Assert.True(dlg.chkColum3.Checked)
-            dlg.chkColum2.Checked = True
-            dlg.optLng1.Checked = True
-            dlg.btnOK.PerformClick()
-            Assert.Equal(DialogResult.OK, dlg.DialogResult)
-        End Using
-        ' Index 2 is the file name column in ListColumMake.
-        Assert.True(OP_ListColum(2).FLAG)
-        Assert.Equal(80, OP_ListColum(2).WIDTH)
-        Assert.False(OP_ListColum(1).FLAG)
-        Assert.True(OP_ListColum(3).FLAG)
-        Assert.True(OP_ListColum(4).FLAG)
-        Assert.Equal(1S, OP_ListColumLng)
-    End Sub
-
-    <Fact>
     Public Sub Colum_Cancel_LeavesColumnsUnchanged()
         Using dlg As New frmColum()
             dlg.Show()
@@ -121,13 +100,19 @@ Public Class DialogTests
             Assert.False(main.ListView1.Columns.ContainsKey("file"))
             Using dlg As New frmColum()
                 dlg.Show()
+                ' The boxes start from the stored settings.
+                Assert.False(dlg.chkColum2.Checked)
+                Assert.True(dlg.chkColum3.Checked)
                 dlg.chkColum2.Checked = True
+                dlg.optLng1.Checked = True
                 dlg.btnOK.PerformClick()
+                Assert.Equal(DialogResult.OK, dlg.DialogResult)
             End Using
             main.ListColumMake()
-            Assert.True(main.ListView1.Columns.ContainsKey("file"))
             Assert.Equal(New String() {"title", "file", "time", "flag"},
                          main.ListView1.Columns.Cast(Of ColumnHeader)().Select(Function(c) c.Name).ToArray())
+            Assert.Equal("ファイル名", main.ListView1.Columns("file").Text)
+            Assert.Equal(80, main.ListView1.Columns("file").Width)
         End Using
     End Sub
 

@@ -1,6 +1,6 @@
 ''' <summary>
-''' The program's own paths through the Windows DLL stand-ins in stubs/native: the drive list
-''' (kernel32), the built-in MIDI engine (winmm) and the OGG engine (ovdec.dll).
+''' The program's own paths through the Windows DLL stand-ins in stubs/native: the built-in MIDI
+''' engine (winmm) and the OGG engine (ovdec.dll); MainWindowTests shows the drive list (kernel32).
 ''' </summary>
 Public Class NativeTests
 
@@ -33,14 +33,6 @@ Public Class NativeTests
         Do Until done() OrElse Now > until
             Threading.Thread.Sleep(20)
         Loop
-    End Sub
-
-    <Fact>
-    Public Sub DriveListShowsAutoDirectoryAndThisMachinesDrive()
-        Using f As New frmMain()
-            f.DriveListMake()
-            Assert.Equal({"AUTO", "Directory", "/ [HDD]"}, f.DriveListBox.Items.Cast(Of String)().ToArray())
-        End Using
     End Sub
 
     <Fact>

@@ -12,7 +12,7 @@
 #include <time.h>
 #include <unistd.h>
 
-/* MIDIENG.MIDIHDR: lpData is an IntPtr, the other fields are Integer. */
+/* MIDIENG.MIDIHDR: lpData is a Long (a pointer on this 64-bit machine), the others Integer. */
 typedef struct {
 	unsigned char *lpData;
 	int dwBufferLength, dwBytesRecorded, dwUser, dwFlags, lpNext, reserved;
