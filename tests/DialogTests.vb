@@ -45,6 +45,17 @@ Public Class DialogTests
         End Using
     End Sub
 
+    ' Each of these reads its art from its .resx as it is created; frmMain's Load creates the
+    ' others (frmMPLAY, frmDebug, frmMain2).
+    <Fact>
+    Public Sub WindowsOpenedFromMenusAreCreatedWithTheirArt()
+        For Each t As Type In {GetType(frmInput), GetType(frmListView), GetType(frmPropaty), GetType(frmSet), GetType(frmMPLAY), GetType(frmDebug), GetType(frmMain2)}
+            Using w As Form = CType(Activator.CreateInstance(t), Form)
+                Assert.NotNull(w)
+            End Using
+        Next
+    End Sub
+
     <Fact>
     Public Sub Colum_Cancel_LeavesColumnsUnchanged()
         Using dlg As New frmColum()
