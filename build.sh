@@ -14,13 +14,15 @@ runner=$(dotnet nuget locals global-packages --list | sed 's/^[^ ]* //')xunit.ru
 cp "$runner"/xunit.console.exe* "$runner"/xunit.runner.*.dll tests/bin/Debug/net48/
 cd tests/bin/Debug/net48
 log=$(mktemp)
+# The tests get a home of their own, where Mono's file dialog keeps its last folder.
+home=$(mktemp -d)
 set +e
-MONO_IOMAP=all timeout 900 xvfb-run -a mono xunit.console.exe FBPLAY2.Tests.dll -noshadow -parallel none "$@" >"$log" 2>&1
+HOME=$home MONO_IOMAP=all timeout 900 xvfb-run -a mono xunit.console.exe FBPLAY2.Tests.dll -noshadow -parallel none "$@" >"$log" 2>&1
 rc=$?
 set -e
 cat "$log"
 summary=$(grep -E "Total: [0-9]+" "$log" | tail -1)
-rm -f "$log"
+rm -rf "$log" "$home"
 total=$(echo "$summary" | sed -E 's/.*Total: ([0-9]+).*/\1/')
 failed=$(echo "$summary" | sed -E 's/.*Failed: ([0-9]+).*/\1/')
 errors=$(echo "$summary" | sed -E 's/.*Errors: ([0-9]+).*/\1/')
