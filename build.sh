@@ -15,9 +15,10 @@ cp "$runner"/xunit.console.exe* "$runner"/xunit.runner.*.dll tests/bin/Debug/net
 cd tests/bin/Debug/net48
 log=$(mktemp)
 # The tests get a home of their own, where Mono's file dialog keeps its last folder.
+# They run under a Japanese locale, as the program does, for its ANSI code page 932.
 home=$(mktemp -d)
 set +e
-HOME=$home MONO_IOMAP=all timeout 900 xvfb-run -a mono xunit.console.exe FBPLAY2.Tests.dll -noshadow -parallel none "$@" >"$log" 2>&1
+HOME=$home LANG=ja_JP.UTF-8 MONO_IOMAP=all timeout 900 xvfb-run -a mono xunit.console.exe FBPLAY2.Tests.dll -noshadow -parallel none "$@" >"$log" 2>&1
 rc=$?
 set -e
 cat "$log"
