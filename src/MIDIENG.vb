@@ -146,7 +146,7 @@ L2:
 		VBMIDI_LoopTime = 0
 		VBMIDI_LoopCount = 0
 		VBMIDI_SeekFlag = &HFF
-		MIDI_Tempo = 120
+		MIDI_Tempo = 500000
 		MIDI_LoopStart = 1
 		MIDI_DataMode = &H0
 		MidiInit()
@@ -343,6 +343,7 @@ L2:
 								VBMTxt = "F04110421240007F0041F7 <- GMtoGS"
 							End If
 
+							tmpLen += 1 ' F0 から F7 までの長さ
 							tmpPtr = Runtime.InteropServices.Marshal.AllocHGlobal(tmpLen)
 							Runtime.InteropServices.Marshal.Copy(bytSysEx, 0, tmpPtr, tmpLen)
 							mHDR.lpData = tmpPtr.ToInt64
@@ -476,7 +477,7 @@ L0:
 		MIDI_SongTime = 0
 		MIDI_SongStart = 0
 		MIDI_SongEnd = 0
-		tmpTempo = 120
+		tmpTempo = 500000
 		TrkCounter = 0
 		For i = 1 To tmHZ
 			tmTrNo(i) = tmTr(i)
@@ -607,7 +608,7 @@ L5:
 				bytSysEx(5) = 0
 				bytSysEx(6) = CByte(VBMIDI_Volume)
 				bytSysEx(7) = 247
-				Dim tmpLen As Short = 7
+				Dim tmpLen As Short = 8
 				Dim tmpPtr = Runtime.InteropServices.Marshal.AllocHGlobal(tmpLen)
 				Runtime.InteropServices.Marshal.Copy(bytSysEx, 0, tmpPtr, tmpLen)
 				mHDR.lpData = tmpPtr.ToInt64
@@ -647,7 +648,7 @@ L5:
 				bytSysEx(5) = 0
 				bytSysEx(6) = &H7F
 				bytSysEx(7) = 247
-				Dim tmpLen As Short = 7
+				Dim tmpLen As Short = 8
 				Dim tmpPtr = Runtime.InteropServices.Marshal.AllocHGlobal(tmpLen)
 				Runtime.InteropServices.Marshal.Copy(bytSysEx, 0, tmpPtr, tmpLen)
 				mHDR.lpData = tmpPtr.ToInt64
@@ -771,7 +772,7 @@ L5:
 			VBMIDI_Time = 0
 			VBMIDI_LoopTime = 0
 			VBMIDI_LoopCount = 0
-			MIDI_Tempo = 120
+			MIDI_Tempo = 500000
 		End If
 
 		SeekTimeCounter = sTime - VBMIDI_Time

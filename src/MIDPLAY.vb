@@ -15,7 +15,7 @@ Module MIDPLAY
                 If frmMPLAY.MPLAY1.Duration = 0 Then errNo = 255
             Case 1        'Int-MIDI
                 errNo = MidiOpen(NOWSONG.SONGFILE)
-                If MIDI_Format = 2 Then
+                If errNo = 0 And MIDI_Format = 2 Then
                     MIDI_cmdOpen = 250
                     Exit Function
                 End If
@@ -41,7 +41,7 @@ Module MIDPLAY
                 NOWSONG.SONGTIME = MIDI_SongTime / 1000
                 NOWSONG.SONGSTART = MIDI_SongStart / 1000
                 NOWSONG.SONGEND = MIDI_SongEnd / 1000
-                NOWSONG.SONGTITLE = MIDI_Title
+                If MIDI_Title <> "" Then NOWSONG.SONGTITLE = MIDI_Title
         End Select
         MIDI_cmdOpen = 0
     End Function
