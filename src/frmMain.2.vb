@@ -150,10 +150,10 @@ Partial Public Class frmMain
 
         'lblTimeなどの表示フォント単位を変更するかどうか調べる
         Dim OSvi As OperatingSystem = Environment.OSVersion()
-        ' Only NT version 5 or later with minor version 0 switches these labels to regular style.
-        ' Any non-NT platform, or NT before 5, takes the Else branch, which also turns the notice
-        ' feature off unless debug mode is on.
-        If OSvi.Platform = PlatformID.Win32NT And OSvi.Version.Major >= 5 Then
+        ' NT version 5 or later and Unix (Mono) take the first branch, where only minor version 0
+        ' switches these labels to regular style. Any other platform, or NT before 5, takes the
+        ' Else branch, which also turns the notice feature off unless debug mode is on.
+        If OSvi.Platform = PlatformID.Win32NT And OSvi.Version.Major >= 5 Or OSvi.Platform = PlatformID.Unix Then
             If (OSvi.Version.Minor = 0) Then
                 'Windows2000
                 lblTime.Font = New Drawing.Font(lblTime.Font.FontFamily, lblTime.Font.Size, FontStyle.Regular)

@@ -193,6 +193,9 @@ Partial Public Class frmMain
                                 Me.TopMost = True
                                 OP_FormTopMost = 1
                                 MenuVisual8.Checked = True
+                                MenuForm6.Checked = True
+                                frmMain2.MenuContext3.Checked = True
+                                frmMain2.TopMost = True
                             End If
                         Case "openplay"
                             If dblVal < 0 Then dblVal = 0

@@ -80,7 +80,7 @@ Public Class frmNotice
             MyPath = FBP_PATH & "\IMG\" & PL_CODE & ".JPG"
         Else
             '該当IDがあるかの検索
-            id = IDSearch(PL_CODE)
+            id = IDSearch(If(PL_CODE, ""))
             If id <> 999 Then
                 ' The same id as last time reuses tempdata.dat instead of calling LinkArc.FileArc
                 ' again.

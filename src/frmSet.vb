@@ -91,7 +91,7 @@ Public Class frmSet
         End Select
         Dim OSVer As OperatingSystem
         OSVer = Environment.OSVersion
-        If OSVer.Platform = PlatformID.Win32NT And OSVer.Version.Major >= 5 Then
+        If OSVer.Platform = PlatformID.Win32NT And OSVer.Version.Major >= 5 Or OSVer.Platform = PlatformID.Unix Then
             GroupBox7.Enabled = True
         Else
             GroupBox7.Enabled = False
@@ -182,6 +182,7 @@ Public Class frmSet
                 CheckBox13.Checked = True
         End Select
         temp_mvbal = OP_MvBalance
+        temp_balance = frmMPLAY.MPLAY1.Balance
         TrackBar2.Value = OP_MvBalance
 
         ' The index into this list is stored as OP_ListSelColor, so it must be 0 to 7. The reset
@@ -278,7 +279,7 @@ Public Class frmSet
 
         Dim OSVer As OperatingSystem
         OSVer = Environment.OSVersion
-        If OSVer.Platform = PlatformID.Win32NT And OSVer.Version.Major >= 5 Then
+        If OSVer.Platform = PlatformID.Win32NT And OSVer.Version.Major >= 5 Or OSVer.Platform = PlatformID.Unix Then
         Else
             OP_NoticeFlag = 0
         End If
@@ -308,7 +309,7 @@ Public Class frmSet
         Else
             i = 0
         End If
-        If i = 1 And SONGMAX > 0 Then
+        If i = 1 And SONGMAX > -1 Then
 
             Dim j2 As Long
             ' The bound is inclusive, so rows 0 through SONGMAX are redrawn.
@@ -407,8 +408,10 @@ Public Class frmSet
 
         If CheckBox8.Checked = True Then
             OP_MvWindow = 1
+            frmMain.MenuPlayOp1.Checked = True
         Else
             OP_MvWindow = 0
+            frmMain.MenuPlayOp1.Checked = False
         End If
         OP_MvBalance = TrackBar2.Value
         ' If neither MIDI engine button is checked, OP_MidiEng keeps its old value.
@@ -766,7 +769,7 @@ Public Class frmSet
         '「新しいフォルダ」ボタンを表示しない
         FolderBrowserDialog1.ShowNewFolderButton = False
         'ダイアログを表示する
-        FolderBrowserDialog1.ShowDialog()
+        If FolderBrowserDialog1.ShowDialog() = DialogResult.Cancel Then Exit Sub
         '選択されたパスを取得する
         Dim myPath As String = FolderBrowserDialog1.SelectedPath
         If myPath = "" Then Exit Sub '選んだ場所にフォルダがない場合は抜ける
