@@ -43,9 +43,9 @@ Module Module1
         GetSongTotal = "Total: " & CStr(SONGMAX + 1) & "曲／Total Time: " & CnvTime2(temp)
     End Function
     ''' <summary>
-    ''' Returns the text from the last backslash or slash on, keeping it, e.g. "C:\a\b.mid" gives
-    ''' "\b.mid". Only positions before the last character are searched, and a name with no
-    ''' backslash or slash there gives "".
+    ''' Returns the text from the last backslash or slash (not one after a "#") on, keeping it, e.g.
+    ''' "C:\a\b.mid" gives "\b.mid". Only positions before the last character are searched, and a
+    ''' name with no backslash or slash there gives "".
     ''' </summary>
     Public Function GetFile(ByRef S As String) As String
     '   ファイル名だけ取り出し
@@ -54,7 +54,7 @@ Module Module1
         If S = "" Then Exit Function
         cnt = 1
         Do
-            If (Mid(S, S.Length - cnt, 1) = "\" Or Mid(S, S.Length - cnt, 1) = "/") Then
+            If (Mid(S, S.Length - cnt, 1) = "\" Or (Mid(S, S.Length - cnt, 1) = "/" And InStrRev(S, "#", S.Length - cnt) = 0)) Then
                 Exit Do
             End If
             cnt = cnt + 1
@@ -66,8 +66,8 @@ Module Module1
         GetFile = Mid(S, S.Length - cnt)
     End Function
     ''' <summary>
-    ''' Returns the text before the last backslash or slash, without it, e.g. "C:\a\b.mid" gives
-    ''' "C:\a". A name with no backslash or slash gives "".
+    ''' Returns the text before the last backslash or slash (not one after a "#"), without it, e.g.
+    ''' "C:\a\b.mid" gives "C:\a". A name with no backslash or slash gives "".
     ''' </summary>
     Public Function GetPath(ByRef S As String) As String
     '   フルパス名からpathのみ取り出し
@@ -76,7 +76,7 @@ Module Module1
         If S = "" Then Exit Function
         cnt = 1
         Do
-            If (Mid(S, S.Length - cnt, 1) = "\" Or Mid(S, S.Length - cnt, 1) = "/") Then
+            If (Mid(S, S.Length - cnt, 1) = "\" Or (Mid(S, S.Length - cnt, 1) = "/" And InStrRev(S, "#", S.Length - cnt) = 0)) Then
                 Exit Do
             End If
             cnt = cnt + 1

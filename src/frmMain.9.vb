@@ -511,7 +511,7 @@ Partial Public Class frmMain
 
     Public Function FileRead(ByVal listno As Short) As Short
 
-        If SONGDATA(listno).SONGMODE = 1 And SONGDATA(listno).SONGMODE > 4 Then
+        If SONGDATA(listno).SONGMODE = 1 Or SONGDATA(listno).SONGMODE > 4 Then
             FileRead = 255
             Exit Function
         End If
@@ -546,9 +546,11 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub ThreadTask()
         Dim mat As String
+        On Error Resume Next
         mat = SONGDATA(trd_no).SONGFILE
         mat = FilePathSearch(mat)
         trd_st = WAVE_EXTENDC(mat, SONGDATA(trd_no).SONGMODE, SONGDATA(trd_no).SONGTIME)
+        If Err.Number <> 0 Then trd_st = 255
     End Sub
 
     Private Sub MenuItem9_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem9.Click

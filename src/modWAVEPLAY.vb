@@ -57,7 +57,7 @@ Module modWAVEPLAY
                     fname = CACHE_DIR & fname
                 End If
 
-                fname = WAVE_EXTEND5(NOWSONG.SONGFILE)
+                fname = WAVE_EXTEND5(fname)
                 If fname = "" Then GoTo ErrL
                 If fname = "OM" Then GoTo ErrL245
                 fname = CACHE_DIR & fname
@@ -683,7 +683,7 @@ out:
     End Function
     Public Function WAVE_LoopGetOGG(ByVal fname As String) As Integer
         Dim fileNo As Integer
-        Dim byteData(255) As Byte
+        Dim byteData(274) As Byte
         Dim i As Integer
         Dim sData As String
         Dim samplingrate As Integer
@@ -954,7 +954,7 @@ ERR_:
         Buf = Buf_Search(fname)
         If OldWaveFile <> fname Then
             If Buf = "" Then
-                Size = Val("&H" & Mid(fname, InStr(fname, "/") + 1, 8) & "&")
+                Size = Val("&H" & Mid(fname, InStr(InStr(fname, "#"), fname, "/") + 1, 8) & "&")
                 ps = Buf_Check(Size)
                 If ps = 9999 Then
                     WAVE_EXTEND1 = "OM"
@@ -1051,7 +1051,7 @@ ERR_:
         fileNo = FreeFile()
         FileOpen(fileNo, fname, OpenMode.Binary, OpenAccess.Read, OpenShare.Shared)
         pos = 1
-        Do
+        Do While pos + 3 <= LOF(fileNo)
             FileGet(fileNo, dtemp, pos)
             If dtemp = &H20746D66 Then
                 FileGet(fileNo, smphz, pos + 12)
@@ -1106,7 +1106,7 @@ ERR_:
 
         delimitor = InStr(srcName, "#")
         If delimitor Then
-            filesize = Val("&H" & Mid$(srcName, InStr(srcName, "/") + 1, 8) & "&")
+            filesize = Val("&H" & Mid$(srcName, InStr(delimitor, srcName, "/") + 1, 8) & "&")
 
             k = Buf_Check(filesize * 2.1)
             If k = 9999 Then
