@@ -4,7 +4,10 @@
 set -e
 cd "$(dirname "$0")"
 dotnet build tests/FBPLAY2.Tests.vbproj -nologo -v q
+# The help file the Help menu opens: chmcmd writes fbplay.chm beside its project; it goes beside the program.
+(cd src/help && chmcmd fbplay.hhp >/dev/null)
 for out in src/bin/Debug/net48 tests/bin/Debug/net48; do
+  cp src/help/fbplay.chm $out/
   gcc -shared -fPIC -O2 -o $out/libkernel32.so stubs/native/kernel32.c
   gcc -shared -fPIC -O2 -pthread -o $out/libwinmm.so stubs/native/winmm.c
   gcc -shared -fPIC -O2 -o $out/ovdec.dll stubs/native/ovdec.c -lvorbisfile
