@@ -6,8 +6,8 @@ Imports AxMediaPlayer
 Module Module2
 
     ''' <summary>
-    ''' Reads a comma-separated playlist from the open file number fn into SONGDATA. PlusNo only
-    ''' decides whether header fields are taken; tracks always start at slot 0.
+    ''' Reads a comma-separated playlist from the open file number fn into SONGDATA. PlusNo decides
+    ''' whether header fields are taken and is the slot the first track goes to.
     ''' </summary>
     Public Function ListLoad_Format4(ByVal fn As Short, ByVal PlusNo As Short) As Short
         On Error GoTo error_
@@ -17,9 +17,9 @@ Module Module2
         Dim temp2 As String
         Dim sp As Short
 
-        sp = 0
-        ' Cuts SONGDATA down to slot 0 before reading. Each accepted track then moves sp on by
-        ' one.
+        sp = PlusNo
+        ' Sizes SONGDATA to end at slot PlusNo before reading, keeping the slots before it. Each
+        ' accepted track then moves sp on by one.
         ReDim Preserve SONGDATA(sp)
 
         Do Until EOF(fn)
@@ -122,18 +122,12 @@ Module Module2
 
                     SONGDATA(sp).SONGEND = Val(StrColGet(temp, ","))
                     temp = StrColCut(temp, ",")
-                    ' The movie column is optional. The fade time is read only when a movie column
-                    ' is present, e.g. "OGG,a.ogg,Intro,90,1,0,0,m.avi,3" gives fade 3.
-                    temp2 = StrColGet(temp, ",")
-                    If temp2 <> "" Then
-                        SONGDATA(sp).SONGMOVIE = temp2
-                        temp = StrColCut(temp, ",")
-                        temp2 = StrColGet(temp, ",")
-                        If temp2 <> "" Then
-                            SONGDATA(sp).SONGFADETIME = Val(StrColGet(temp, ","))
-                            temp = StrColCut(temp, ",")
-                        End If
-                    End If
+                    ' The movie and fade columns are read every time, empty or not, e.g.
+                    ' "OGG,a.ogg,Intro,90,1,0,0,,3" gives no movie and fade 3.
+                    SONGDATA(sp).SONGMOVIE = StrColGet(temp, ",")
+                    temp = StrColCut(temp, ",")
+                    SONGDATA(sp).SONGFADETIME = Val(StrColGet(temp, ","))
+                    temp = StrColCut(temp, ",")
 
                     ' A rejected line does not advance sp, so the next line writes over the same
                     ' slot.
@@ -144,6 +138,8 @@ Module Module2
                 End If
             End If
         Loop
+        ' SONGMAX ends at the last accepted track, so a rejected last line leaves no row.
+        SONGMAX = sp - 1
 
         Exit Function
 error_:

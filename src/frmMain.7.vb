@@ -369,7 +369,7 @@ DelEnd:
         SONGMAX = -1
         ' A nonzero PlusNo appends the loaded entries starting at that index instead of replacing
         ' the list.
-        If PlusNo <> 0 Then SONGMAX = PlusNo
+        If PlusNo <> 0 Then SONGMAX = PlusNo - 1
 
         STR = ""
 

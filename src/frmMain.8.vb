@@ -285,12 +285,12 @@ ErrorHandler:
 
                 Case "DAT", "PLW", "PLM", "PLC"
                     ' SONGMAX > -1 means the list is not empty. The third argument to ListLoad is
-                    ' SONGMAX when the user keeps the current list, and 0 after clearing or when
-                    ' the list was empty.
+                    ' the first new slot (SONGMAX + 1) when the user keeps the current list, and 0
+                    ' after clearing or when the list was empty.
                     If SONGMAX > -1 Then
                         staus = MsgBox("現在のリストを破棄してもいいですか？", MsgBoxStyle.Information Or MsgBoxStyle.YesNo, "リストを開く")
                         If staus <> MsgBoxResult.Yes Then
-                            staus = SONGMAX
+                            staus = SONGMAX + 1
                         Else
                             OldFileName = ""
                             ListClear()

@@ -135,7 +135,7 @@ Module modWAVEPLAY
             NOWSONG_MovieMode = 2
             With frmMPLAY.MPLAY2
                 .AutoStart = False
-                If Mid$(NOWSONG.SONGMOVIE, 2, 1) <> ":" Then
+                If Mid$(NOWSONG.SONGMOVIE, 2, 1) <> ":" And Mid$(NOWSONG.SONGMOVIE, 1, 1) <> "/" Then
                     .FileName = GetPath(NOWSONG.SONGFILE) & NOWSONG.SONGMOVIE
                 Else
                     .FileName = NOWSONG.SONGMOVIE
