@@ -89,8 +89,9 @@ Partial Public Class frmMain
                         If LOOP_FLAG = 1 Then
                             ' With looping on, the remaining time is measured to SONGEND after
                             ' OP_LpCtSet passes. E.g. start 10, end 70 and OP_LpCtSet 3 give 70 +
-                            ' 60 * 2 = 190 s.
+                            ' 60 * 2 = 190 s. A song without a loop end (0) passes whole.
                             nowTime2 = NOWSONG.SONGEND + (NOWSONG.SONGEND - NOWSONG.SONGSTART) * (OP_LpCtSet - 1)
+                            If NOWSONG.SONGEND = 0 Then nowTime2 = NOWSONG.SONGTIME * OP_LpCtSet
                         End If
                     Else
                         nowTime2 = NOWSONG.SONGTIME
@@ -99,7 +100,7 @@ Partial Public Class frmMain
                     If nowTime2 < 0 Then nowTime2 = 0
                     lblTime.Text = "-" & CnvTime(Int(nowTime2))
                     lblTimeMin.Text = "." _
-                        & VBRight("00" & Mid(Str(Int(((nowTime2 - nowTime3) - Int(nowTime2 - nowTime3)) * 100)), 2), 2)
+                        & VBRight("00" & Mid(Str(Int((nowTime2 - Int(nowTime2)) * 100)), 2), 2)
                     ' Restore the song length so the seek bar check below uses it rather than the
                     ' remaining time.
                     nowTime2 = NOWSONG.SONGTIME

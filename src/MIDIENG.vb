@@ -156,7 +156,7 @@ L2:
 	End Function
 
 	Function MidiPause() As Integer
-		If VBMIDI_Status = vsSTOP OrElse (VBMIDI_Status And vsSEEK) = vsSEEK Then Exit Function
+		If VBMIDI_Status = vsSTOP OrElse ((VBMIDI_Status And vsSEEK) = vsSEEK AndAlso VBMIDI_PauseFlag <> 0) Then Exit Function
 		If VBMIDI_PauseFlag <> 0 Then
 			VBMIDI_PlayFlag = &HFF
 			MidiReset()

@@ -720,6 +720,7 @@ Err:
             If SONGNO > SONGMAX Then
                 If OP_ModeStop = 1 And LOOP_MODE = 2 Then
                     SONGNO = SONGMAX
+                    cmdStop()
                     Exit Sub
                 Else
                     SONGNO = 0
@@ -790,16 +791,16 @@ Err:
     End Sub
 
     ''' <summary>
-    ''' RndSongCt is increased before use, so only slots 1 to SONGMAX are played from here. Past the
-    ''' last slot the counter returns to 0 and nothing plays.
+    ''' RndSongCt counts the songs of a round and is increased before use, so slot RndSongCt - 1
+    ''' is played: slots 0 to SONGMAX. Past the last slot the counter returns to 0 and nothing plays.
     ''' </summary>
     Public Sub RndMode(Optional ByVal flag As Short = 0)
         RndSongCt = RndSongCt + 1
-        If RndSongCt > SONGMAX Then
+        If RndSongCt > SONGMAX + 1 Then
             RndSongCt = 0
             Exit Sub
         End If
-        SONGNO = RndSongNo(RndSongCt)
+        SONGNO = RndSongNo(RndSongCt - 1)
         ' With cache reading on, a fade or flag 1 only preloads the chosen song. The caller plays
         ' it later.
         If NOWSONG.SONGMODE < 5 And OP_CacheRead = 1 Then

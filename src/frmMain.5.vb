@@ -235,12 +235,14 @@ Partial Public Class frmMain
                 ' SONGEND 100 gives Maxpos 206.
                 Maxpos = 412 / Module1.NOWSONG.SONGTIME * End_pos
             End If
-            ' picSeek1 does not move during the drag, so Left + e.X - xx is the new handle
-            ' position. Only picSeek2 follows the mouse.
-            If picSeek1.Left + e.X - xx <= Maxpos And picSeek1.Left + e.X - xx >= 7 Then
-                picSeek2.Left = picSeek1.Left + e.X - xx
+            ' picSeek1 does not move during the drag, so Left + x - xx is the new handle
+            ' position, x being the mouse relative to picSeek1 (under Mono the hidden picSeek1
+            ' gets e.X relative to the control under the mouse). Only picSeek2 follows the mouse.
+            Dim x As Integer = picSeek1.PointToClient(MousePosition).X
+            If picSeek1.Left + x - xx <= Maxpos And picSeek1.Left + x - xx >= 7 Then
+                picSeek2.Left = picSeek1.Left + x - xx
             Else
-                If picSeek1.Left + e.X - xx > Maxpos Then
+                If picSeek1.Left + x - xx > Maxpos Then
                     picSeek2.Left = Maxpos
                 Else
                     picSeek2.Left = 4

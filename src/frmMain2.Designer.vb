@@ -141,6 +141,7 @@ Partial Class frmMain2
         'HScrollBar1
         '
         Me.HScrollBar1.Location = New System.Drawing.Point(213, 52)
+        Me.HScrollBar1.Maximum = 109
         Me.HScrollBar1.Name = "HScrollBar1"
         Me.HScrollBar1.Size = New System.Drawing.Size(68, 10)
         Me.HScrollBar1.TabIndex = 8
@@ -171,6 +172,9 @@ Partial Class frmMain2
         '
         'ContextMenuStrip1
         '
+        ' The shortcut is set before the item is added: Mono's ToolStripManager takes a menu
+        ' item's shortcut only when the item is added with it or given it on a laid-out strip.
+        Me.MenuContext9.ShortcutKeys = System.Windows.Forms.Keys.F9
         Me.ContextMenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MenuContext1, Me.ToolStripSeparator2, Me.MenuContext2, Me.MenuContext4, Me.MenuContext3, Me.ToolStripSeparator1, Me.MenuContext9})
         Me.ContextMenuStrip1.Name = "ContextMenuStrip1"
         Me.ContextMenuStrip1.Size = New System.Drawing.Size(204, 126)
@@ -217,7 +221,6 @@ Partial Class frmMain2
         'MenuContext9
         '
         Me.MenuContext9.Name = "MenuContext9"
-        Me.MenuContext9.ShortcutKeys = System.Windows.Forms.Keys.F9
         Me.MenuContext9.Size = New System.Drawing.Size(203, 22)
         Me.MenuContext9.Text = "フルモードに戻る(&X)"
         '

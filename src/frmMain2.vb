@@ -2,9 +2,9 @@ Public Class frmMain2
     Dim OP_NEXTSONG As Short = 0
 
     Private Sub HScrollBar1_Scroll(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles HScrollBar1.Scroll
-        VolumeChenge()
-
         frmMain.HScrollBar1.Value = HScrollBar1.Value
+
+        VolumeChenge()
 
     End Sub
 
