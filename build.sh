@@ -17,9 +17,11 @@ runner=$(dotnet nuget locals global-packages --list | sed 's/^[^ ]* //')xunit.ru
 cp "$runner"/xunit.console.exe* "$runner"/xunit.runner.*.dll tests/bin/Debug/net48/
 cd tests/bin/Debug/net48
 log=$(mktemp)
-# The tests get a home of their own, where Mono's file dialog keeps its last folder.
+# The tests get a home of their own, where Mono's file dialog keeps its last folder; it falls
+# back to ~/Desktop when that folder (or the one the program asks for) is gone.
 # They run under a Japanese locale, as the program does, for its ANSI code page 932.
 home=$(mktemp -d)
+mkdir "$home/Desktop"
 set +e
 HOME=$home LANG=ja_JP.UTF-8 MONO_IOMAP=all timeout 900 xvfb-run -a mono xunit.console.exe FBPLAY2.Tests.dll -noshadow -parallel none "$@" >"$log" 2>&1
 rc=$?

@@ -27,9 +27,14 @@ Public Class MidiEngineTests
     Public Sub Dispose() Implements IDisposable.Dispose
         EndLog()
         cmdStop()
+        ' A short song that ended by itself is still stopping (the engine waits 500 ms); the next
+        ' test's song would not start until it has.
+        WaitForStop()
         f.ListClear()
         OP_MidiEng = 0
         SYS_MIDIMODE = 0
+        ' The marks are drawn again without the engine's "fmt0", as after a stop.
+        f.DisplayMark(dmFlag)
         OP_ErrWindow = 0
         VBMIDI_MasterVolumeFlag = 0
         VBMIDI_Volume = savedVolume
@@ -45,6 +50,13 @@ Public Class MidiEngineTests
         IO.File.WriteAllBytes(file, head.Concat(track).Concat(New Byte() {0, &HFF, &H2F, 0}).ToArray())
         Return file
     End Function
+
+    Private Sub WaitForStop()
+        Dim until As Date = Now.AddSeconds(5)
+        Do Until VBMIDI_Status = vsSTOP OrElse Now > until
+            Pump(50)
+        Loop
+    End Sub
 
     ' Standard error, where the MIDI-out device writes each message, goes to a file until EndLog.
     Private Sub StartLog()
@@ -71,10 +83,7 @@ Public Class MidiEngineTests
                                                      0, &H90, &H3C, &H64, &H60, &H80, &H3C, 0})
         StartLog()
         SongOpen(mid, 0)
-        Dim until As Date = Now.AddSeconds(5)
-        Do Until VBMIDI_Status = vsSTOP OrElse Now > until
-            Pump(50)
-        Loop
+        WaitForStop()
         Dim sent As String() = EndLog()
         Assert.Contains("F0 7E 7F 09 01 F7", sent)
         Assert.Contains("F0 41 10 42 12 40 00 7F 00 41 F7", sent)
@@ -100,7 +109,11 @@ Public Class MidiEngineTests
         f.MenuPlayOp2_5.PerformClick()
         StartLog()
         SongOpen(mid, 0)
-        Pump(200)
+        ' The engine's own time: the stand-in's timer may tick late at first, then catches up.
+        Dim until As Date = Now.AddSeconds(5)
+        Do Until VBMIDI_Time >= 200 OrElse Now > until
+            Pump(10)
+        Loop
         Dim sent As String() = EndLog()
         Assert.Equal(2.0, SONGDATA(0).SONGTIME, 2)
         Assert.Equal("00:02", f.ListView1.Items(0).SubItems(1).Text)
