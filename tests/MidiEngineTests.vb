@@ -21,6 +21,9 @@ Public Class MidiEngineTests
         OP_MidiEng = 1
         cmdStop()
         f.ListClear()
+        ' The engine keeps quiet for 500 ms of play after a seek; one that another test stopped
+        ' sooner would mute the start of the next song.
+        SeekWaitCounter = 0
         Directory.CreateDirectory(dir)
     End Sub
 
@@ -109,12 +112,14 @@ Public Class MidiEngineTests
         f.MenuPlayOp2_5.PerformClick()
         StartLog()
         SongOpen(mid, 0)
-        ' The engine's own time: the stand-in's timer may tick late at first, then catches up.
+        ' The first note goes out at once; the second, with no tempo event, half a second later.
+        Dim sent As String() = {}
         Dim until As Date = Now.AddSeconds(5)
-        Do Until VBMIDI_Time >= 200 OrElse Now > until
+        Do Until sent.Contains("90 3C 64") OrElse Now > until
             Pump(10)
+            sent = File.ReadAllLines(log)
         Loop
-        Dim sent As String() = EndLog()
+        EndLog()
         Assert.Equal(2.0, SONGDATA(0).SONGTIME, 2)
         Assert.Equal("00:02", f.ListView1.Items(0).SubItems(1).Text)
         Assert.Contains("90 3C 64", sent)
