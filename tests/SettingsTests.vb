@@ -123,6 +123,19 @@ Public Class SettingsTests
         Assert.True(Notice.Opacity > 0, "the notice did not fade in")
     End Sub
 
+    ' A #CODE in the notice's table takes its picture from FBPGRP.DAT beside the program.
+    <Fact>
+    Public Sub NoticeOfAListWithAKnownCodeShowsItsPictureAndTheSongPlaysOn()
+        OP_NoticeFlag = 1
+        Dim list As String = Path.Combine(dir, "ys6.dat")
+        File.WriteAllLines(list, {"#FORMAT_VERSION 4.06", "#TITLE Notice list", "#CODE YS6",
+                                  "WAV," & WriteWave(Path.Combine(dir, "song.wav"), 2) & ",Notice song,2,0,0,0,,0"})
+        Assert.Equal(0S, f.ListLoad(list, 1S, 0S))
+        cmdPlay()
+        Assert.Equal("PLAY", PlayerState)
+        Assert.Equal(New Drawing.Size(64, 64), Notice.pctImage.Image.Size)
+    End Sub
+
     <Fact>
     Public Sub CancelKeepsTheSoundEffectBalance()
         ' balance=3 in FBPLAY.INI.
