@@ -49,14 +49,6 @@ Module modWAVEPLAY
                 OldWaveFile = NOWSONG.SONGFILE
             Case 9
 
-                p1 = InStr(NOWSONG.SONGFILE, "#")
-                If p1 <> 0 Then
-                    fname = WAVE_EXTEND1(NOWSONG.SONGFILE)
-                    If fname = "" Then GoTo ErrL
-                    If fname = "OM" Then GoTo ErrL245
-                    fname = CACHE_DIR & fname
-                End If
-
                 fname = WAVE_EXTEND5(fname)
                 If fname = "" Then GoTo ErrL
                 If fname = "OM" Then GoTo ErrL245
@@ -707,17 +699,16 @@ out:
                     i += 10
                     sData = ""
                     For j = 0 To 8
-                        If byteData(i + j) > 47 And byteData(i + 4) < 58 Then sData += Chr(byteData(i + j))
+                        If byteData(i + j) > 47 And byteData(i + j) < 58 Then sData += Chr(byteData(i + j))
                     Next
                     loopPo0 = sData
                     samplingrate = Val(sData)
                     temp1 = samplingrate / 44100.0#
-                End If
-                If byteData(i + 4) = Asc("L") And byteData(i + 10) = Asc("=") Then
+                ElseIf byteData(i + 4) = Asc("L") And byteData(i + 10) = Asc("=") Then
                     i += 11
                     sData = ""
                     For j = 0 To 8
-                        If byteData(i + j) > 47 And byteData(i + 4) < 58 Then sData += Chr(byteData(i + j))
+                        If byteData(i + j) > 47 And byteData(i + j) < 58 Then sData += Chr(byteData(i + j))
                     Next
                     loopPo1 = sData
                     temp2 = (Val(sData) + samplingrate) / 44100.0#
@@ -1335,6 +1326,11 @@ ERR_:
             WAVE_EXTEND5 = Buf
             Exit Function
         End If
+        tempbuf = fname
+        If InStr(fname, "#") Then
+            If Buf_Check(Val("&H" & Mid(fname, InStr(InStr(fname, "#"), fname, "/") + 1, 8) & "&")) = 9999 Then Return "OM"
+            tempbuf = CACHE_DIR & WAVE_EXTEND1SUB(fname, 0)
+        End If
         ProgressBarEvent(1)
 
         btRIFF = New Byte() {&H52, &H49, &H46, &H46, &H0, &H0, &H0, &H0, _
@@ -1346,7 +1342,7 @@ ERR_:
             Kill(CACHE_DIR & "\fbplay\wptemp0.wav")
         End If
 
-        My.Computer.FileSystem.CopyFile(fname, CACHE_DIR & "\fbplay\wptemp0.wav", True)
+        My.Computer.FileSystem.CopyFile(tempbuf, CACHE_DIR & "\fbplay\wptemp0.wav", True)
         File.SetAttributes(CACHE_DIR & "\fbplay\wptemp0.wav", FileAttributes.Normal)
 
 
@@ -1355,7 +1351,7 @@ ERR_:
 
         ProgressBarEvent(2)
 
-        filesize = FileLen(fname)
+        filesize = FileLen(tempbuf)
         isize = BitConverter.GetBytes(filesize)
         Array.Copy(isize, 0, btRIFF, 4, 4)
 

@@ -98,15 +98,33 @@ Public Class CacheTests
         Return d.ToArray()
     End Function
 
+    ' A WAV3 entry: a WAVE with its RIFF, size, WAVE, fmt and data words scrambled.
+    Private Function Wav3(ByVal seconds As Double) As Byte()
+        Dim wav As Byte() = File.ReadAllBytes(WriteWave(Path.Combine(dir, "b.wav"), seconds))
+        For Each i As Integer In {0, 1, 2, 3, 4, 5, 6, 7, 8, 9, 10, 11, 12, 13, 14, 15, 36, 37, 38, 39}
+            wav(i) = CByte(wav(i) Xor &H5A)
+        Next
+        Return wav
+    End Function
+
+    ' An OGG file's first bytes as the program reads its loop tags: zeros, then the comments,
+    ' each after its length, the first one's text from byte "at" on.
+    Private Function Ogg(ByVal at As Integer, ParamArray comments As String()) As String
+        Dim file As String = Path.Combine(dir, "tags.ogg")
+        Using w As New BinaryWriter(IO.File.Create(file))
+            w.Write(New Byte(at - 5) {})
+            For Each c As String In comments
+                w.Write(c.Length) : w.Write(Text.Encoding.ASCII.GetBytes(c))
+            Next
+            w.Write(New Byte(300) {})
+        End Using
+        Return file
+    End Function
+
     <Fact>
     Public Sub PackedWaveDecAndWav3RowsPlayFromTheCacheWithinItsLimit()
         Dim wav As Byte() = File.ReadAllBytes(WriteWave(Path.Combine(dir, "a.wav"), 27))
-        Dim wav3 As Byte() = File.ReadAllBytes(WriteWave(Path.Combine(dir, "b.wav"), 1))
-        ' A WAV3 entry has its RIFF, size, WAVE, fmt and data words scrambled.
-        For Each i As Integer In {0, 1, 2, 3, 4, 5, 6, 7, 8, 9, 10, 11, 12, 13, 14, 15, 36, 37, 38, 39}
-            wav3(i) = CByte(wav3(i) Xor &H5A)
-        Next
-        Dim names As String() = Pack(wav, Dec(25), wav, wav3)
+        Dim names As String() = Pack(wav, Dec(25), wav, Wav3(1))
         LoadList("WAV," & names(0), "DEC," & names(1), "WAV," & names(2), "WAV3," & names(3))
         ' 環境設定's cache limit of 1 MB holds one of the 0.5-0.6 MB entries at a time.
         OP_BufSize = 1
@@ -142,6 +160,47 @@ Public Class CacheTests
         SongOpen(Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "data", "lateloop.ogg")), 2)
         Assert.Equal(0.2, SONGDATA(0).SONGSTART, 6)
         Assert.Equal(0.4, SONGDATA(0).SONGEND, 6)
+    End Sub
+
+    <Fact>
+    Public Sub OggLoopStartFollowedByACommentOf60CharactersKeepsItsDigits()
+        ' The byte after "8820" is the next comment's length, 60 ("<").
+        SongOpen(Ogg(100, "LOOPSTART=8820", "COMMENT=" & New String("x"c, 52), "LOOPLENGTH=176400"), 2)
+        Assert.Equal(0.2, SONGDATA(0).SONGSTART, 6)
+        Assert.Equal(4.2, SONGDATA(0).SONGEND, 6)
+    End Sub
+
+    <Fact>
+    Public Sub OggLoopStartTagAtByte255IsRead()
+        ' LOOPLENGTH from byte 234 on puts LOOPSTART's "L" at byte 255.
+        SongOpen(Ogg(234, "LOOPLENGTH=176400", "LOOPSTART=44100"), 2)
+        Assert.Equal(1.0, SONGDATA(0).SONGSTART, 6)
+        Assert.Equal(4.0, SONGDATA(0).SONGEND, 6)
+    End Sub
+
+    <Fact>
+    Public Sub PackedWav3RowsUnderASmallCachePlayTheirOwnEntries()
+        ' A 1 MB cache holds both entries, not also a second copy of the first.
+        OP_BufSize = 1
+        Dim names As String() = Pack(Wav3(19), Wav3(14))
+        LoadList("WAV3," & names(0), "WAV3," & names(1))
+        For i As Integer = 0 To 1
+            SONGNO = CShort(i)
+            cmdPlay()
+            Assert.True(PlayerState = "PLAY", "row " & i & ": " & f.lblSongTitle.Text)
+            Assert.Equal({19.0, 14.0}(i), SONGDATA(i).SONGTIME, 2)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub PackedWav3RowPlaysAgainWithTheCacheOff()
+        OP_Cache = 0
+        LoadList("WAV3," & Pack(Wav3(1))(0))
+        For i As Integer = 1 To 2
+            SONGNO = 0
+            cmdPlay()
+            Assert.True(PlayerState = "PLAY", "play " & i & ": " & f.lblSongTitle.Text)
+        Next
     End Sub
 
     <Fact>
