@@ -514,6 +514,7 @@ Err:
                     SONGDATA(SONGMAX) = SONGTEMP
                     frmMain.ListPlus(SONGMAX)
                     SONGNO = SONGMAX
+                    RndModeInit()
                 End If
             Case "MID"
                 sg2 = MIDI_SetData(sg)
@@ -525,6 +526,7 @@ Err:
                     SONGDATA(SONGMAX) = SONGTEMP
                     frmMain.ListPlus(SONGMAX)
                     SONGNO = SONGMAX
+                    RndModeInit()
                 End If
             Case "DAT", "PLW", "PLM"
                 ' Loading a list file replaces the current list, so the user must confirm when

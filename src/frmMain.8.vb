@@ -156,6 +156,7 @@ ErrorHandler:
                 SONGDATA(SONGMAX) = SONGTEMP
         End Select
         ListPlus(SONGMAX)
+        RndModeInit()
         Return retval
     End Function
 
@@ -275,6 +276,7 @@ ErrorHandler:
                     ReDim Preserve SONGDATA(SONGMAX)
                     SONGDATA(SONGMAX) = SONGTEMP
                     ListPlus(SONGMAX)
+                    RndModeInit()
                 Case "MID"
                     voiceInfo = MIDI_SetData(temp)
                     If voiceInfo = 255 Then Exit Sub
@@ -282,6 +284,7 @@ ErrorHandler:
                     ReDim Preserve SONGDATA(SONGMAX)
                     SONGDATA(SONGMAX) = SONGTEMP
                     ListPlus(SONGMAX)
+                    RndModeInit()
 
                 Case "DAT", "PLW", "PLM", "PLC"
                     ' SONGMAX > -1 means the list is not empty. The third argument to ListLoad is

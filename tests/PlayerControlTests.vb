@@ -275,6 +275,15 @@ Public Class PlayerControlTests
         Assert.Equal({0S, 1S, 2S}, played.OrderBy(Function(n) n).ToArray())
     End Sub
 
+    <Fact>
+    Public Sub RandomChosenOnAnEmptyListGoesOnToTheNextOfTheSongsAddedAfter()
+        f.MenuOption5.PerformClick()
+        AddSongs(2, "a", "b", "c")
+        f.btnPlay.PerformClick()
+        f.btnNext.PerformClick()
+        Assert.Equal("PLAY", PlayerState)
+    End Sub
+
     '----- the volume bars and mute -----
 
     <Fact>
