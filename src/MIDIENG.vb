@@ -146,6 +146,7 @@ L2:
 		VBMIDI_LoopTime = 0
 		VBMIDI_LoopCount = 0
 		VBMIDI_SeekFlag = &HFF
+		SeekWaitCounter = 0
 		MIDI_Tempo = 500000
 		MIDI_LoopStart = 1
 		MIDI_DataMode = &H0

@@ -199,8 +199,8 @@ Partial Public Class frmMain
 
     ''' <summary>
     ''' Ignored while VBMIDI_Status bit &amp;H20 is set, for a MIDI song when SYS_MIDIMODE is 1 and
-    ''' OP_SeekMode is 0, or while Timer2 runs. Otherwise it hides picSeek1 and pauses with flag 0
-    ''' until MouseUp.
+    ''' OP_SeekMode is 0, or while Timer2 runs. Otherwise it hides picSeek1 and, unless PlayerState
+    ''' is PAUSE, pauses with flag 0 until MouseUp.
     ''' </summary>
     Private Sub picSeek1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picSeek1.MouseDown
         Dim PauseFlag As Short
@@ -211,14 +211,16 @@ Partial Public Class frmMain
         yy = e.Y
         mv = True
         picSeek1.Visible = False
-        Select Case Module1.NOWSONG.SONGMODE
-            Case 0 To 15
-                PauseFlag = 0
-                WAVE_cmdPause(PauseFlag)
-            Case 16
-                PauseFlag = 0
-                MIDI_cmdPause(PauseFlag)
-        End Select
+        If PlayerState <> "PAUSE" Then
+            Select Case Module1.NOWSONG.SONGMODE
+                Case 0 To 15
+                    PauseFlag = 0
+                    WAVE_cmdPause(PauseFlag)
+                Case 16
+                    PauseFlag = 0
+                    MIDI_cmdPause(PauseFlag)
+            End Select
+        End If
     End Sub
 
     Private Sub picSeek1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picSeek1.MouseMove

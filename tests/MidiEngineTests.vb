@@ -21,9 +21,6 @@ Public Class MidiEngineTests
         OP_MidiEng = 1
         cmdStop()
         f.ListClear()
-        ' The engine keeps quiet for 500 ms of play after a seek; one that another test stopped
-        ' sooner would mute the start of the next song.
-        SeekWaitCounter = 0
         Directory.CreateDirectory(dir)
     End Sub
 
@@ -129,6 +126,33 @@ Public Class MidiEngineTests
         f.btnRR.PerformClick()
         Pump(700)
         Assert.InRange(VBMIDI_Time, 500L, 1500L)
+    End Sub
+
+    <Fact>
+    Public Sub SongPlayedRightAfterASeekSendsItsFirstNote()
+        ' Fast forward 5 s into a note 8 s long; the next song starts at once.
+        f.MenuPlayOp2_5.PerformClick()
+        SongOpen(WriteMidi("long.mid", {0, &H90, &H3C, &H64, &HBC, 0, &H80, &H3C, 0}), 0)
+        f.btnFF.PerformClick()
+        Dim until As Date = Now.AddSeconds(5)
+        Do Until (VBMIDI_Status And vsSEEK) = 0 OrElse Now > until
+            Pump(10)
+        Loop
+        StartLog()
+        SongOpen(WriteMidi("next.mid", {0, &H90, &H3E, &H64, &H60, &H80, &H3E, 0}), 0)
+        WaitForStop()
+        Assert.Contains("90 3E 64", EndLog())
+    End Sub
+
+    <Fact>
+    Public Sub PressingTheHandleOfAPausedSongLeavesItPaused()
+        f.MenuPlayOp2_5.PerformClick()
+        SongOpen(WriteMidi("long.mid", {0, &H90, &H3C, &H64, &HBC, 0, &H80, &H3C, 0}), 0)
+        f.btnPause.PerformClick()
+        ' Pressed and let go where it is, the handle seeks there; the song stays paused.
+        PlayerControlTests.Mouse(f.picSeek1, "OnMouseDown", 2, 2)
+        PlayerControlTests.Mouse(f.picSeek1, "OnMouseUp", 2, 2)
+        Assert.Equal(vsPAUSE, VBMIDI_Status And vsPAUSE)
     End Sub
 
     <Fact>

@@ -76,7 +76,7 @@ Public Class PlayerControlTests
     End Function
 
     ' Raises a control's own mouse event (OnMouseDown, OnMouseMove, OnMouseUp), as a click does.
-    Private Shared Sub Mouse(ByVal c As Control, ByVal name As String, ByVal x As Integer, ByVal y As Integer)
+    Friend Shared Sub Mouse(ByVal c As Control, ByVal name As String, ByVal x As Integer, ByVal y As Integer)
         GetType(Control).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)})
     End Sub
 
