@@ -211,16 +211,15 @@ Partial Public Class frmMain
         yy = e.Y
         mv = True
         picSeek1.Visible = False
-        If PlayerState <> "PAUSE" Then
-            Select Case Module1.NOWSONG.SONGMODE
-                Case 0 To 15
-                    PauseFlag = 0
-                    WAVE_cmdPause(PauseFlag)
-                Case 16
-                    PauseFlag = 0
-                    MIDI_cmdPause(PauseFlag)
-            End Select
-        End If
+        If PlayerState = "PAUSE" Then Exit Sub
+        Select Case Module1.NOWSONG.SONGMODE
+            Case 0 To 15
+                PauseFlag = 0
+                WAVE_cmdPause(PauseFlag)
+            Case 16
+                PauseFlag = 0
+                MIDI_cmdPause(PauseFlag)
+        End Select
     End Sub
 
     Private Sub picSeek1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picSeek1.MouseMove
