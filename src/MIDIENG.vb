@@ -124,6 +124,7 @@ L2:
 	End Function
 
 	Function MidiInit() As Integer
+		If aTimer IsNot Nothing Then aTimer.Stop()
 		aTimer = New MyTimer
 	End Function
 

@@ -267,6 +267,7 @@ DelEnd:
             ListView1.Select()
         End If
         LST_SelectNo = SONGNO
+        RndModeInit()
         Call ListIconOn()
 
         Me.Text = "FBPLAY - " & PL_GAMETITLE & "(*)"

@@ -303,6 +303,7 @@ ErrorHandler:
                         staus = 0
                     End If
                     voiceInfo = ListLoad(temp, CShort(0), staus)
+                    RndModeInit()
                     ' A successful load makes this path the default name for the next save.
                     If voiceInfo = 0 Then
                         OldFileName = temp

@@ -129,6 +129,7 @@ Partial Public Class frmMain
         If mat = 7 Then Exit Sub
         ListClear()
         Call ListLoad(fn, 1, 0)
+        RndModeInit()
     End Sub
 
     Private Sub ContextMenuStrip6_Opening(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles ContextMenuStrip6.Opening

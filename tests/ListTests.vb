@@ -87,7 +87,7 @@ Public Class ListTests
     End Sub
 
     ' Presses the button with this text on the next message box (within 5 s, else closes it).
-    Private Shared Sub AnswerMessageBox(ByVal button As String)
+    Friend Shared Sub AnswerMessageBox(ByVal button As String)
         Dim until As Date = Now.AddSeconds(5)
         Dim tm As New Timer With {.Interval = 100}
         AddHandler tm.Tick,
@@ -106,7 +106,7 @@ Public Class ListTests
         GetType(Control).GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {e})
     End Sub
 
-    Private Shared Sub DropFile(ByVal c As Control, ByVal file As String)
+    Friend Shared Sub DropFile(ByVal c As Control, ByVal file As String)
         Dim data As New DataObject(DataFormats.FileDrop, New String() {file})
         Raise(c, "OnDragDrop", New DragEventArgs(data, 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))
     End Sub

@@ -156,6 +156,20 @@ Public Class MidiEngineTests
     End Sub
 
     <Fact>
+    Public Sub PlayPressedOnAPausedSongPlaysItAgainAndTheOldTimerIsStopped()
+        SongOpen(WriteMidi("long.mid", {0, &H90, &H3C, &H64, &HBC, 0, &H80, &H3C, 0}), 0)
+        f.btnPause.PerformClick()
+        Pump(100)
+        f.btnPlay.PerformClick()
+        ' The paused song's timer, left running, would call back into a collected MyTimer.
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
+        GC.Collect()
+        Pump(500)
+        Assert.Equal(vsPLAY, VBMIDI_Status)
+    End Sub
+
+    <Fact>
     Public Sub TitleIsTheShiftJisTrackNameOrElseStaysTheFileName()
         ' Track name "ゲーム音楽" in Shift-JIS.
         Dim named As String = WriteMidi("named.mid", {0, &HFF, 3, 10, &H83, &H51, &H81, &H5B, &H83, &H80, &H89, &HB9, &H8A, &H79,

@@ -284,6 +284,35 @@ Public Class PlayerControlTests
         Assert.Equal("PLAY", PlayerState)
     End Sub
 
+    <Fact>
+    Public Sub RandomGoesOnToTheNextOfTheSongsOfAListDroppedOnTheSongList()
+        f.MenuOption5.PerformClick()
+        Dim list As String = Path.Combine(dir, "abc.dat")
+        File.WriteAllLines(list, {"#FORMAT_VERSION 4.06"}.Concat({"a", "b", "c"}.Select(Function(n) "WAV," & WriteWave(Path.Combine(dir, n & ".wav"), 2) & "," & n & ",2,1,0,0,,0")).ToArray())
+        ListTests.DropFile(f.ListView1, list)
+        f.btnPlay.PerformClick()
+        f.btnNext.PerformClick()
+        Assert.Equal("PLAY", PlayerState)
+    End Sub
+
+    <Fact>
+    Public Sub RandomPlaysOnThroughTheRowsLeftAfterRowsAreDeleted()
+        AddSongs(2, "a", "b", "c", "d", "e", "f", "g", "h", "i", "j")
+        f.MenuOption5.PerformClick()
+        ' Two rows stay; an order of ten rows would seldom name only those two.
+        For i As Integer = 1 To 8
+            f.ListView1.Items(i).Selected = True
+        Next
+        ListTests.AnswerMessageBox("Yes")
+        f.ToolStripButton5.PerformClick()
+        Assert.Equal(1S, SONGMAX)
+        f.btnPlay.PerformClick()
+        For i As Integer = 1 To 3
+            f.btnNext.PerformClick()
+            Assert.Equal("PLAY", PlayerState)
+        Next
+    End Sub
+
     '----- the volume bars and mute -----
 
     <Fact>
