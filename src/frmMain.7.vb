@@ -235,6 +235,7 @@ ReDel:
         If i = SONGNO Then
             SONGNO = -1
             Call TIMER_SET1(False)
+            Call TIMER_SET7(False)
         End If
         If i < SONGNO Then SONGNO = SONGNO - 1
 

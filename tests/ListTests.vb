@@ -221,6 +221,25 @@ Public Class ListTests
         Assert.EndsWith("(*)", f.Text)
     End Sub
 
+    ' Deleting the playing row stops its icon timer too, so the window runs on and 次 plays a row
+    ' that is left.
+    <Fact>
+    Public Sub DeletingThePlayingRowLeavesTheWindowRunningAndNextPlaysARowLeft()
+        For Each name As String In {"a", "b", "c"}
+            SongOpen(WriteWave(Path.Combine(dir, name & ".wav"), If(name = "b", 60, 2)), 2)
+        Next
+        SONGNO = 1
+        cmdPlay()
+        f.ListView1.Items(1).Selected = True
+        AnswerMessageBox("Yes")
+        f.ToolStripButton5.PerformClick()
+        Pump(1200)
+        Assert.Equal({"/a.wav", "/c.wav"}, Rows())
+        f.btnNext.PerformClick()
+        Assert.Equal("PLAY", PlayerState)
+        Assert.Equal("/a.wav", NOWSONG.SONGTITLE)
+    End Sub
+
     ' frmInput: Cancel keeps the item; OK with a start past the length is refused with the field
     ' marked; OK with good fields stores them and renames the row.
     <Fact>
