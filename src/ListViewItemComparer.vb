@@ -72,22 +72,24 @@ Public Class ListViewItemComparer
     End Sub
     Public Function Compare(ByVal x As Object, ByVal y As Object) As Integer Implements IComparer.Compare
         Dim Res As Integer = 0
+        Dim cmode As ComparerMode = _mode
         ' Zwei einzelne Einträge
         Dim l1 As ListViewItem = CType(x, ListViewItem)
         Dim l2 As ListViewItem = CType(y, ListViewItem)
         ' Wenn benötigen – stellt sicher, dass nach der gleichen Spalte sortiert wird
         If Not _columnModes Is Nothing AndAlso _columnModes.Length > _column Then
-            ' The per-column mode is written into _mode, so Mode keeps that value after the sort.
-            _mode = _columnModes(_column)
+            ' The per-column mode is used for this compare only, so Mode keeps the caller's value.
+            cmode = _columnModes(_column)
         End If
         ' Vergleich der einzelnen Einträge
-        Select Case _mode
+        Select Case cmode
             Case ComparerMode.String ' Vergleich als Stringwerte
                 ' Culture-sensitive comparison of the subitem text.
                 Res = String.Compare(l1.SubItems(_column).Text, l2.SubItems(_column).Text)
             Case ComparerMode.Integer ' Vergleich als Integerwerte
-                ' Throws if either text is not a valid integer.
-                Res = Int32.Parse(l1.SubItems(_column).Text) - Int32.Parse(l2.SubItems(_column).Text)
+                ' Throws if either text is not a valid integer. CompareTo cannot overflow as a
+                ' difference can.
+                Res = Int32.Parse(l1.SubItems(_column).Text).CompareTo(Int32.Parse(l2.SubItems(_column).Text))
             Case ComparerMode.DateTime ' Vergleich als DateTimewerte
                 Res = DateTime.Compare(DateTime.Parse(l1.SubItems(_column).Text), DateTime.Parse(l2.SubItems(_column).Text))
         End Select

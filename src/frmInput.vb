@@ -78,13 +78,13 @@ Public Class frmInput
 	End Sub
     ''' <summary>
     ''' Returns 0 when the entry was stored and 255 when a check failed. On 255 nothing in SONGDATA
-    ''' is written, and the offending field is shown in yellow. The range checks use the stored
-    ''' SONGMODE, not the type picked in ComboBox1.
+    ''' is written, and the offending field is shown in yellow. The range checks use the type
+    ''' picked in ComboBox1, which the entry is stored as.
     ''' </summary>
     Public Function SetData() As Short
         '■入力値チェック
-        If SONGDATA(LST_EDITNO).SONGMODE < 8 And SONGDATA(LST_EDITNO).SONGMODE <> 1 Then
-            'WAVE、OGG、DEC、AVI、MIDIの時にチェック
+        If cmb1Sel = "WAVE" Or cmb1Sel = "OGG" Or cmb1Sel = "DEC" Or cmb1Sel = "AVI" Or cmb1Sel = "WAVE2" Then
+            'WAVE、OGG、DEC、AVI、その他WAVEの時にチェック
             If (Val(txtTime.Text) < Val(txtStart.Text)) Or (Val(txtStart.Text) < 0) Then
                 txtStart.BackColor = System.Drawing.Color.Yellow
                 MsgBox("開始位置の指定を間違っています。演奏時間より大きい数字は指定できません", MsgBoxStyle.OkOnly, "開始位置の記述エラー")

@@ -131,6 +131,9 @@ ErrorHandler:
         Dim tmpbuf As String
         Dim clmn As Integer
 
+        ' A read error closes the file being read before it is passed on to the caller.
+        On Error GoTo ErrorHandler
+
         List2Max = 0
         ListView2.Items.Clear()
         ' Clearing slots 0 to 99 requires LViewData to have at least 100 entries.
@@ -149,8 +152,13 @@ ErrorHandler:
             savfn = FreeFile()
             FileOpen(savfn, dirname & "\" & fname, OpenMode.Input)
 
-            Input(savfn, stmp)
+            ' An empty file has no first line to read; it keeps an empty title.
+            stmp = ""
+            If Not EOF(savfn) Then Input(savfn, stmp)
             LViewData(List2Max).TITLE = ""
+            LViewData(List2Max).MEMO1 = ""
+            LViewData(List2Max).MEMO2 = ""
+            LViewData(List2Max).MEMO3 = ""
 
             ' Format 4 files are scanned line by line. Format 3 files are read as comma-separated
             ' fields. Files of any other format keep an empty title.
@@ -255,8 +263,9 @@ ErrorHandler:
                   FBP_VER.BUILD & "." & FBP_VER.REVISON)
 
         For i As Integer = 0 To List2Max - 0
-            PrintLine(savfn, LViewData(i).TITLE & "," & LViewData(i).FNAME & "," & LViewData(i).MEMO1 & "," & _
-                      LViewData(i).MEMO2 & "," & LViewData(i).MEMO3)
+            ' WriteLine quotes each field, so Input reads a title or memo with a comma back whole.
+            WriteLine(savfn, LViewData(i).TITLE, LViewData(i).FNAME, LViewData(i).MEMO1, _
+                      LViewData(i).MEMO2, LViewData(i).MEMO3)
         Next
 
         FileClose(savfn)
@@ -266,6 +275,11 @@ ErrorHandler:
             Kill(dirname & "\listtemp.dat")
         End If
         Rename(dirname & "\listtemp.da_", dirname & "\listtemp.dat")
+        Exit Sub
+
+ErrorHandler:
+        FileClose(savfn)
+        Err.Raise(Err.Number, , Err.Description)
 
     End Sub
 
@@ -445,7 +459,11 @@ ErrorHandler:
         ' 0 uses the cached index when it is valid. 1 always rescans the folder.
         Select Case flag
             Case 0
-                Call List2ListLoad(TextBox1.Text, 0)
+                ' An index from another build (99) or one that cannot be read (255) is rebuilt, as
+                ' at Load.
+                If List2ListLoad(TextBox1.Text, 0) <> 0 Then
+                    Call List2ListLoad(TextBox1.Text, 1)
+                End If
             Case 1
                 Call List2Make(TextBox1.Text)
         End Select

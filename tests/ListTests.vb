@@ -277,6 +277,22 @@ Public Class ListTests
         Assert.EndsWith("(*)", f.Text)
     End Sub
 
+    ' An MP3 item changed to WAVE is checked as a WAVE: a start past the length is refused.
+    <Fact>
+    Public Sub ItemChangedFromMP3ToWaveRefusesAStartPastTheLength()
+        f.ListLoad(WriteList("mp3.dat", "#FORMAT_VERSION 4.06", "WAV2,a.mp3,A,90,0,0,0,,0"), 1S, 0S)
+        f.ListView1.Items(0).Selected = True
+        WhenShown(Of frmInput)(
+            Sub(dlg)
+                dlg.ComboBox1.SelectedIndex = 0
+                dlg.txtStart.Text = "100"
+                AnswerMessageBox("OK")
+                dlg.btnOK.PerformClick()
+            End Sub)
+        f.ToolStripButton6.PerformClick()
+        Assert.Equal({CDbl(MODE_WAV2), 0.0}, {CDbl(SONGDATA(0).SONGMODE), SONGDATA(0).SONGSTART})
+    End Sub
+
     ' frmListPropaty (the toolbar's 情報): shows the list's header, refuses a comma, stores on OK.
     <Fact>
     Public Sub ListPropertiesShowTheHeaderAndStoreItOnOK()
@@ -331,6 +347,71 @@ Public Class ListTests
         Assert.Equal("Alpha", PL_GAMETITLE)
         Assert.EndsWith("alpha.dat", OldFileName)
         Assert.True(File.Exists(Path.Combine(ListViewerDir, "listtemp.dat")))
+    End Sub
+
+    ' The viewer's index (listtemp.dat), read back at the next opening, keeps a title and a memo
+    ' with commas whole.
+    <Fact>
+    Public Sub ListViewerReadsBackTitlesWithCommasFromItsIndex()
+        WriteList("lists/comma.dat", "#FORMAT_VERSION 4.06", "#TITLE Alpha, Beta", "#MEMO1 one, two, three, four, five")
+        ListViewerDir = Path.Combine(dir, "lists")
+        List2CmbNo = 3
+        Dim shown() As String = {}
+        For Each pass As Integer In {1, 2}
+            List2Max = 0
+            WhenShown(Of frmListView)(Sub(dlg) shown = dlg.ListView2.Items.Cast(Of ListViewItem)().Select(Function(r) r.Text & "|" & r.SubItems(1).Text).ToArray())
+            f.MenuFile1.PerformClick()
+        Next
+        Assert.Equal({"Alpha, Beta|comma.dat"}, shown)
+    End Sub
+
+    ' A folder picked with the folder button whose index came from another build is scanned again.
+    <Fact>
+    Public Sub ListViewerRebuildsTheIndexOfAPickedFolderFromAnotherBuild()
+        WriteList("listdata/alpha.dat", "#FORMAT_VERSION 4.06", "#TITLE Alpha")
+        WriteList("listdata/listtemp.dat", "#FBPLAY2 LISTVIEW 0.0.0.0")
+        FBP_PATH = dir
+        ListViewerDir = Path.Combine(dir, "gone")
+        List2Max = 0
+        List2CmbNo = 3
+        Dim shown() As String = {}
+        WhenShown(Of frmListView)(
+            Sub(dlg)
+                WhenShown(Of Form)(Sub(browser) CType(browser.AcceptButton, Button).PerformClick(), "DialogForm")
+                dlg.Button4.PerformClick()
+                shown = dlg.ListView2.Items.Cast(Of ListViewItem)().Select(Function(r) r.Text).ToArray()
+            End Sub)
+        f.MenuFile1.PerformClick()
+        Assert.Equal({"Alpha"}, shown)
+    End Sub
+
+    ' The viewer's リスト更新 passes over an empty file in the folder.
+    <Fact>
+    Public Sub ListViewerRefreshPassesOverAnEmptyFile()
+        WriteList("lists/alpha.dat", "#FORMAT_VERSION 4.06", "#TITLE Alpha")
+        WriteList("lists/empty.dat")
+        ListViewerDir = Path.Combine(dir, "lists")
+        List2Max = 0
+        List2CmbNo = 3
+        Dim shown() As String = {}
+        WhenShown(Of frmListView)(
+            Sub(dlg)
+                dlg.Button1.PerformClick()
+                shown = dlg.ListView2.Items.Cast(Of ListViewItem)().Select(Function(r) r.Text).ToArray()
+            End Sub)
+        f.MenuFile1.PerformClick()
+        Assert.Equal({"Alpha"}, shown)
+    End Sub
+
+    ' A column past the per-column modes is compared in the mode the caller set.
+    <Fact>
+    Public Sub SorterUsesTheCallersModeForAColumnPastTheColumnModes()
+        Dim sorter As New ListViewItemComparer(0, SortOrder.Ascending, ListViewItemComparer.ComparerMode.Integer)
+        sorter.ColumnModes = {ListViewItemComparer.ComparerMode.String}
+        Dim a As New ListViewItem({"a", "10"}), b As New ListViewItem({"b", "9"})
+        sorter.Compare(a, b)
+        sorter.Column = 1
+        Assert.True(sorter.Compare(a, b) > 0, "10 sorted before 9")
     End Sub
 
     ' A song named without its folder is found through the list's #PATH (folder;characters to
