@@ -31,6 +31,9 @@ Module MIDIENG
 	Public VBMIDI_RunStat(VBMIDI_MAXTRK) As Byte
 	Public VBMIDI_RPGTLoopPos(VBMIDI_MAXTRK) As Integer
 	Public VBMIDI_OldPos(VBMIDI_MAXTRK) As Integer
+	Public VBMIDI_LoopTrkFlag(VBMIDI_MAXTRK) As Short ' ループ開始時のフラグ
+	Public VBMIDI_LoopTrkStatus(VBMIDI_MAXTRK) As Short ' ループ開始時の状態
+	Public VBMIDI_LoopRunStat(VBMIDI_MAXTRK) As Byte ' ループ開始時のランニングステータス
 	Public VBMIDI_Interval As Integer = 1 ' タイマーインターバル
 	Private MIDIDATA As Byte() ' MIDIデータ
 	Public VBMIDI_Counter As Long ' MIDIカウンタ
@@ -124,7 +127,7 @@ L2:
 	End Function
 
 	Function MidiInit() As Integer
-		If aTimer IsNot Nothing Then aTimer.Stop()
+		If aTimer IsNot Nothing Then aTimer.Stop() : MyTimer.timeEndPeriod(1) ' 古いタイマーの timeBeginPeriod を戻す
 		aTimer = New MyTimer
 	End Function
 
@@ -140,6 +143,7 @@ L2:
 			VBMIDI_RunStat(i) = 0
 			VBMIDI_RPGTLoopPos(i) = VBMIDI_TrkStart(i)
 			VBMIDI_OldPos(i) = 0
+			VBMIDI_LoopTrkFlag(i) = 0 : VBMIDI_LoopTrkStatus(i) = 0 : VBMIDI_LoopRunStat(i) = 0
 		Next i
 		VBMIDI_Counter = 0
 		VBMIDI_PauseFlag = &HFF
@@ -173,7 +177,7 @@ L2:
 	End Function
 
 	Function MidiStop() As Integer
-		If VBMIDI_Status = 0 OrElse VBMIDI_PlayFlag = &HFF Then Exit Function
+		If VBMIDI_Status = 0 OrElse (VBMIDI_PlayFlag = &HFF AndAlso VBMIDI_PauseFlag <> 0) Then Exit Function
 		VBMIDI_PlayFlag = &HFF
 		VBMIDI_SeekFlag = 0
 		MidiReset()
@@ -355,7 +359,9 @@ L2:
 							mHDR.dwUser = 0
 							midiOutPrepareHeader(hMid, mHDR, Len(mHDR))
 							ii = midiOutLongMsg(hMid, mHDR, Len(mHDR))
-							midiOutUnprepareHeader(hMid, mHDR, Len(mHDR))
+							Do While midiOutUnprepareHeader(hMid, mHDR, Len(mHDR)) = 65 ' MIDIERR_STILLPLAYING: 送信が終わるまで待つ
+								System.Threading.Thread.Sleep(1)
+							Loop
 							Runtime.InteropServices.Marshal.FreeHGlobal(tmpPtr)
 							If sysExFlag <> 0 Then ' モード異常設定時だけ実行
 								ii = 20 '' 待ち時間 / 20ミリ秒
@@ -377,11 +383,19 @@ L2:
 										Select Case Asc(VBMTxt)
 											Case 65 ' A
 												MIDI_LoopStart = VBMIDI_DataPos(i)
+												For trkNo = 1 To CByte(MIDI_Track) ' 全トラックの位置とカウンタ(A からの差分)を保存
+													VBMIDI_RPGTLoopPos(trkNo) = VBMIDI_DataPos(trkNo) : VBMIDI_OldPos(trkNo) = VBMIDI_TrkCounter(trkNo) - VBMIDI_TrkCounter(i)
+													VBMIDI_LoopTrkFlag(trkNo) = VBMIDI_Flag(trkNo) : VBMIDI_LoopTrkStatus(trkNo) = VBMIDI_TrkStatus(trkNo) : VBMIDI_LoopRunStat(trkNo) = VBMIDI_RunStat(trkNo)
+												Next
+												VBMIDI_LoopTrkFlag(i) = 0 ' このトラックは A の次のデルタタイムから
 											Case 66 ' B
 												If VBMIDI_LoopFlag = 0 Then
-													VBMIDI_DataPos(i) = MIDI_LoopStart
+													MidiReset() ' B と同時刻の後のトラックのノートオフは送られない
+													For trkNo = 1 To CByte(MIDI_Track) ' 全トラックを A の時点に戻す
+														VBMIDI_DataPos(trkNo) = VBMIDI_RPGTLoopPos(trkNo) : VBMIDI_TrkCounter(trkNo) = VBMIDI_OldPos(trkNo)
+														VBMIDI_Flag(trkNo) = VBMIDI_LoopTrkFlag(trkNo) : VBMIDI_TrkStatus(trkNo) = VBMIDI_LoopTrkStatus(trkNo) : VBMIDI_RunStat(trkNo) = VBMIDI_LoopRunStat(trkNo)
+													Next
 													VBMIDI_LoopTime = MIDI_SongStart
-													VBMIDI_TrkCounter(i) = 0
 													VBMIDI_Counter = 0
 													VBMIDI_LoopCount += 1
 												End If
@@ -620,7 +634,9 @@ L5:
 				mHDR.dwUser = 0
 				midiOutPrepareHeader(hMid, mHDR, Len(mHDR))
 				midiOutLongMsg(hMid, mHDR, Len(mHDR))
-				midiOutUnprepareHeader(hMid, mHDR, Len(mHDR))
+				Do While midiOutUnprepareHeader(hMid, mHDR, Len(mHDR)) = 65 ' MIDIERR_STILLPLAYING: 送信が終わるまで待つ
+					System.Threading.Thread.Sleep(1)
+				Loop
 				Runtime.InteropServices.Marshal.FreeHGlobal(tmpPtr)
 		End Select
 	End Sub
@@ -660,7 +676,9 @@ L5:
 				mHDR.dwUser = 0
 				midiOutPrepareHeader(hMid, mHDR, Len(mHDR))
 				midiOutLongMsg(hMid, mHDR, Len(mHDR))
-				midiOutUnprepareHeader(hMid, mHDR, Len(mHDR))
+				Do While midiOutUnprepareHeader(hMid, mHDR, Len(mHDR)) = 65 ' MIDIERR_STILLPLAYING: 送信が終わるまで待つ
+					System.Threading.Thread.Sleep(1)
+				Loop
 				Runtime.InteropServices.Marshal.FreeHGlobal(tmpPtr)
 		End Select
 	End Sub

@@ -543,6 +543,7 @@ Error1:
             If OFFSET = 0 Then
                 opf.Close()
                 opf.Dispose()
+                WAVE_WAVEGET_NEW = 9999
                 Exit Function
             End If
         Else
@@ -582,7 +583,7 @@ Error1:
         opf.Dispose()
 
         wrf.Seek(4, IO.SeekOrigin.Begin)
-        bt55s = BitConverter.GetBytes(wrf.Length - 1 - 8)
+        bt55s = BitConverter.GetBytes(wrf.Length - 8)
         wrf.Write(bt55s, 0, 4)
         wrf.Flush()
 
@@ -643,7 +644,7 @@ out:
         If mode = 1 Then
             Dim bt54(4) As Byte
             wrf.Seek(4, IO.SeekOrigin.Begin)
-            bt54 = BitConverter.GetBytes(wrf.Length - 1 - 8)
+            bt54 = BitConverter.GetBytes(wrf.Length - 8)
             wrf.Write(bt54, 0, 4)
             wrf.Flush()
             wrf.Seek(40, IO.SeekOrigin.Begin)
@@ -842,6 +843,8 @@ ERR_:
                         i = ret
                     Else
                         i = 0
+                        If WvBuf(0).FILENAME = NOWSONG.SONGFILE Then i = 1
+                        Buf_Delete(WvBuf(i).FILENAME)
                     End If
                 End If
 
@@ -952,7 +955,7 @@ ERR_:
                     Exit Function
                 End If
                 WAVE_EXTEND1 = WAVE_EXTEND1SUB(fname, flag)
-
+                If WAVE_EXTEND1 = "" Then Exit Function
                 Buf = Buf_Add(fname, "wptemp_w.wav")
             End If
         End If
@@ -1036,7 +1039,7 @@ ERR_:
     Public Function WvHzGet(ByVal fname As String) As Integer
         Dim fileNo As Integer
         Dim pos As Integer
-        Dim smphz As Byte
+        Dim smphz As Integer
         Dim dtemp As Integer
 
         fileNo = FreeFile()
@@ -1056,12 +1059,7 @@ ERR_:
         Dim smphz_int As Integer
 
         FileClose(fileNo)
-        If smphz = &H22 Then
-            smphz_int = 22050
-        End If
-        If smphz = &H44 Then
-            smphz_int = 44100
-        End If
+        smphz_int = smphz
         WvHzGet = CInt(smphz_int)
 
     End Function
@@ -1190,7 +1188,7 @@ ERR_:
 
             opf.Read(bt1, 0, 8)
             pos = BitConverter.ToInt32(bt1, 0)
-            If opf.Position + pos >= opf.Length Or pos = 0 Then Exit While
+            If opf.Position + pos > opf.Length Or pos = 0 Then Exit While
 
             opf.Read(bt1, 0, pos)
             wrf.Write(bt1, 0, pos)
@@ -1203,7 +1201,7 @@ ERR_:
         End With
         With wrf
             .Seek(4, IO.SeekOrigin.Begin)
-            bt1 = BitConverter.GetBytes(.Length - 1 - 8)
+            bt1 = BitConverter.GetBytes(.Length - 8)
             .Write(bt1, 0, 4)
             .Flush()
             .Seek(74, IO.SeekOrigin.Begin)
@@ -1250,9 +1248,10 @@ ERR_:
                     tempExt = WAVE_EXTEND1(fname)
                     If tempExt = "" Then
                         WAVE_EXTENDC = 250
+                        Exit Function
                     ElseIf tempExt = "OM" Then
                         WAVE_EXTENDC = 245
-
+                        Exit Function
                     End If
                     tempExt = CACHE_DIR & tempExt
                 Else
@@ -1352,7 +1351,7 @@ ERR_:
         ProgressBarEvent(2)
 
         filesize = FileLen(tempbuf)
-        isize = BitConverter.GetBytes(filesize)
+        isize = BitConverter.GetBytes(filesize - 8)
         Array.Copy(isize, 0, btRIFF, 4, 4)
 
         wrf = New IO.FileStream(CACHE_DIR & "\fbplay\wptemp0.wav", IO.FileMode.Open, IO.FileAccess.Write)

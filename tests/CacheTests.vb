@@ -155,6 +155,25 @@ Public Class CacheTests
     End Sub
 
     <Fact>
+    Public Sub CacheUnpackWithTheCacheFullOfThePlayingSongSaysSo()
+        OP_BufSize = 1
+        Dim wav As Byte() = File.ReadAllBytes(WriteWave(Path.Combine(dir, "a.wav"), 27))
+        Dim names As String() = Pack(wav, wav)
+        LoadList("WAV," & names(0), "WAV," & names(1))
+        SONGNO = 0
+        cmdPlay()
+        Assert.Equal("[展開失敗 - キャッシュ容量が足りません]", Unpack(1))
+    End Sub
+
+    <Fact>
+    Public Sub CacheUnpackOfAnEntryPastTheEndOfItsFileKeepsNoCacheEntry()
+        Dim name As String = Pack(File.ReadAllBytes(WriteWave(Path.Combine(dir, "a.wav"), 1)))(0)
+        LoadList("WAV," & Left(name, name.Length - 8) & "00100000")
+        Assert.Equal("[展開失敗 - /pack.dat#00000100/00100000 が見つかりません]", Unpack(0))
+        Assert.DoesNotContain(WvBuf, Function(b) b.FILENAME <> "")
+    End Sub
+
+    <Fact>
     Public Sub OggLoopPointsAreReadNearTheEndOfItsFirst256Bytes()
         ' data/lateloop.ogg: LOOPSTART=8820 and LOOPLENGTH=8820, the latter at byte 245.
         SongOpen(Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "data", "lateloop.ogg")), 2)

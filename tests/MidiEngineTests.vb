@@ -170,6 +170,31 @@ Public Class MidiEngineTests
     End Sub
 
     <Fact>
+    Public Sub StopPressedOnAPausedSongStopsItSoThatPlayStartsItAgain()
+        SongOpen(WriteMidi("long.mid", {0, &H90, &H3C, &H64, &HBC, 0, &H80, &H3C, 0}), 0)
+        f.btnPause.PerformClick()
+        f.btnStop.PerformClick()
+        Assert.Equal(vsSTOP, VBMIDI_Status)
+        f.btnPlay.PerformClick()
+        Assert.Equal(vsPLAY, VBMIDI_Status)
+    End Sub
+
+    <Fact>
+    Public Sub EveryTrackOfAFormat1FileGoesBackToTheLoopStart()
+        ' Track 2 plays a note from 48 ticks to 144; track 1, put before it, marks the loop start
+        ' "A" at 48 ticks and its end "B" at 144.
+        Dim bytes As Byte() = File.ReadAllBytes(WriteMidi("loop.mid", {&H30, &H90, &H3E, &H64, &H60, &H80, &H3E, 0}, 1))
+        bytes(11) = 2
+        File.WriteAllBytes(Path.Combine(dir, "loop.mid"), bytes.Take(14).Concat(New Byte() {&H4D, &H54, &H72, &H6B, 0, 0, 0, 14,
+            &H30, &HFF, 6, 1, &H41, &H60, &HFF, 6, 1, &H42, 0, &HFF, &H2F, 0}).Concat(bytes.Skip(14)).ToArray())
+        StartLog()
+        SongOpen(Path.Combine(dir, "loop.mid"), 0)
+        Pump(600)
+        ' Each pass of the 100 ms loop plays the note again.
+        Assert.InRange(EndLog().Count(Function(line) line = "90 3E 64"), 2, 10)
+    End Sub
+
+    <Fact>
     Public Sub TitleIsTheShiftJisTrackNameOrElseStaysTheFileName()
         ' Track name "ゲーム音楽" in Shift-JIS.
         Dim named As String = WriteMidi("named.mid", {0, &HFF, 3, 10, &H83, &H51, &H81, &H5B, &H83, &H80, &H89, &HB9, &H8A, &H79,

@@ -59,6 +59,18 @@ Public Class PlayTests
     End Sub
 
     <Fact>
+    Public Sub WaveAt11025HzKeepsItsSmplLoopPoints()
+        Dim wav As Byte() = File.ReadAllBytes(WriteWave(Path.Combine(dir, "low.wav"), 2, 0.5, 1.0))
+        BitConverter.GetBytes(11025).CopyTo(wav, 24)
+        BitConverter.GetBytes(11025).CopyTo(wav, 28)
+        File.WriteAllBytes(Path.Combine(dir, "low.wav"), wav)
+        SongOpen(Path.Combine(dir, "low.wav"), 0)
+        ' The loop points, 11025 and 22050 samples in, are 1 s and 2 s at this rate.
+        Assert.Equal(1.0, SONGDATA(0).SONGSTART, 3)
+        Assert.Equal(2.0, SONGDATA(0).SONGEND, 3)
+    End Sub
+
+    <Fact>
     Public Sub WaveAtItsEndGoesOnToTheNextSongInListMode()
         LOOP_MODE = 2
         SongOpen(WriteWave(Path.Combine(dir, "first.wav"), 2.5), 2)
