@@ -7,7 +7,7 @@ Module Module1
     ''' </summary>
     Public Function CnvTime(ByRef temp As Double) As String
         '   Cnvert time
-        CnvTime = VBRight("00" & Mid(Str(CLng(temp) \ 60), 2), 2) & ":" & VBRight("00" & Mid(Str(Int(temp) Mod 60), 2), 2)
+        CnvTime = VBRight("00" & Mid(Str(CLng(Int(temp)) \ 60), 2), 2) & ":" & VBRight("00" & Mid(Str(Int(temp) Mod 60), 2), 2)
         ' A non-zero time under one second would show as "00:00", so it is shown as "00:01".
         If temp <> 0 And CnvTime = "00:00" Then
             '   なぜか00:01を表示
@@ -21,8 +21,8 @@ Module Module1
     Public Function CnvTime2(ByRef temp As Double) As String
         '   Cnvert time
         Dim hour, min, sec As Integer
-        hour = CLng(temp) \ 3600
-        min = CLng(temp) \ 60 Mod 60
+        hour = CLng(Int(temp)) \ 3600
+        min = CLng(Int(temp)) \ 60 Mod 60
         sec = CInt(Int(temp) Mod 60)
         CnvTime2 = ""
         If hour <> 0 Then

@@ -794,10 +794,19 @@ Err:
 
     ''' <summary>
     ''' RndSongCt counts the songs of a round and is increased before use, so slot RndSongCt - 1
-    ''' is played: slots 0 to SONGMAX. Past the last slot the counter returns to 0 and nothing plays.
+    ''' is played: slots 0 to SONGMAX. A round begun by Play (RndSongCt 1) has already played
+    ''' SONGNO, so at its second song the slot holding SONGNO is swapped with slot 0, and slots 1
+    ''' to SONGMAX hold the songs left. Past the last slot the counter returns to 0 and nothing
+    ''' plays.
     ''' </summary>
     Public Sub RndMode(Optional ByVal flag As Short = 0)
+        Dim i As Integer
         RndSongCt = RndSongCt + 1
+        If RndSongCt = 2 Then
+            For i = 1 To SONGMAX
+                If RndSongNo(i) = SONGNO Then RndSongNo(i) = RndSongNo(0) : RndSongNo(0) = SONGNO
+            Next
+        End If
         If RndSongCt > SONGMAX + 1 Then
             RndSongCt = 0
             Exit Sub

@@ -5,9 +5,9 @@ Public Class frmDebug
                     ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         '終了後にアンロードされないため閉じる処理をオーパーライド
 
-        e.Cancel = True
-        ' Closing is cancelled above, so the form is never disposed and can be shown again with
-        ' its log intact.
+        e.Cancel = (e.CloseReason = CloseReason.UserClosing)
+        ' A close by the user is cancelled above, so the form is not disposed and can be shown
+        ' again with its log intact; a shutdown or Application.Exit goes through.
         Me.Visible = False
 
     End Sub

@@ -2,10 +2,11 @@ Public Class frmMPLAY
 
     'フォームのクロージング時
     Private Sub frmMPLAY_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        ' Closing is cancelled and the form is only hidden, so this instance and its players stay
-        ' alive; the close menu item and F12 end up here too. The matching menu items on frmMain
-        ' are unchecked so they show the window as hidden.
-        e.Cancel = True                     'クロージングをキャンセル
+        ' A close by the user is cancelled and the form is only hidden, so this instance and its
+        ' players stay alive; the close menu item and F12 end up here too. A shutdown or
+        ' Application.Exit goes through. The matching menu items on frmMain are unchecked so they
+        ' show the window as hidden.
+        e.Cancel = (e.CloseReason = CloseReason.UserClosing) 'クロージングをキャンセル
         Me.Visible = False
         frmMain.MenuVisual3.Checked = False
         frmMain.MenuForm3.Checked = False
@@ -99,6 +100,8 @@ Public Class frmMPLAY
         MenuSize100.Checked = False
         MenuSize150.Checked = True
         MenuSize200.Checked = False
+
+        If NOWSONG_MovieX = 0 Then Exit Sub
 
         Select Case NOWSONG_MovieMode
             Case 1

@@ -232,7 +232,7 @@ Partial Public Class frmMain
 
         'モニタのX,Y座標の取得
         x1 = Screen.PrimaryScreen.WorkingArea.Right
-        y1 = Screen.PrimaryScreen.WorkingArea.Height
+        y1 = Screen.PrimaryScreen.WorkingArea.Bottom
 
         If Me.Top < 0 Then Me.Top = 0
         If Me.Left < 0 Then Me.Left = 0

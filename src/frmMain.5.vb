@@ -6,7 +6,7 @@ Partial Public Class frmMain
     ''' <summary>
     ''' Writes every option to FBPLAY.IN_, closes it, then swaps it in as FBPLAY.INI. Rename fails
     ''' if the target exists, so the old INI must be deleted first. A leftover FBPLAY.IN_ is removed
-    ''' when the rename did not take it.
+    ''' when the rename did not take it. When writing FBPLAY.IN_ failed, the old INI stays.
     ''' </summary>
     Sub INISave()
         Dim f As Integer, i As Integer
@@ -19,6 +19,7 @@ Partial Public Class frmMain
         ' FileOpen.
         ChDrive(Module1.FBP_PATH)
         ChDir(Module1.FBP_PATH)
+        Err.Clear()
 
         f = FreeFile()
         FileOpen(f, "FBPLAY.IN_", OpenMode.Output, OpenAccess.Write)
@@ -134,6 +135,7 @@ Partial Public Class frmMain
 
         End With
         FileClose(f)
+        If Err.Number <> 0 Then Exit Sub
 
         '動作を改善するよう変更 060131
         If System.IO.File.Exists("FBPLAY.INI") = True Then
@@ -337,7 +339,7 @@ Partial Public Class frmMain
     Sub SeekBarEnabled(ByVal value As Boolean)
         picSeek1.Enabled = value
         picSeek2.Enabled = value
-        picSeekBar.Enabled = True
+        picSeekBar.Enabled = value
     End Sub
 
     ''' <summary>
@@ -362,7 +364,7 @@ Partial Public Class frmMain
             ratio = 412 / Module1.NOWSONG.SONGTIME
             Select Case Module1.NOWSONG.SONGMODE
                 Case 0 To 15 'WAVE
-                    If Module1.NOWSONG.SONGEND > 1 Or Module1.NOWSONG.SONGEND < Module1.NOWSONG.SONGTIME Then
+                    If Module1.NOWSONG.SONGEND > 1 And Module1.NOWSONG.SONGEND < Module1.NOWSONG.SONGTIME Then
                         sx = ratio * Module1.NOWSONG.SONGSTART
                         sw = ratio * (Module1.NOWSONG.SONGEND - Module1.NOWSONG.SONGSTART)
                         picSeekLoop.Left = sx + 11

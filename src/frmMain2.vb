@@ -9,9 +9,10 @@ Public Class frmMain2
     End Sub
 
     Private Sub frmMain2_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        ' Closing is cancelled and the form only hides, so this instance stays alive and is shown
-        ' again later. MenuContext9 relies on this path too.
-        e.Cancel = True
+        ' A close by the user is cancelled and the form only hides, so this instance stays alive
+        ' and is shown again later; a shutdown or Application.Exit goes through. MenuContext9
+        ' relies on this path too.
+        e.Cancel = (e.CloseReason = CloseReason.UserClosing)
         Me.Visible = False
         frmMain.Visible = True
         SYS_CompactMode = 0

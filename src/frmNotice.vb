@@ -103,9 +103,15 @@ Public Class frmNotice
             'ファイルの表示
             Dim FS As System.IO.FileStream = _
              New System.IO.FileStream(MyPath, System.IO.FileMode.Open, System.IO.FileAccess.Read)
-            Me.pctImage.Image = System.Drawing.Image.FromStream(FS)
+            Dim img As System.Drawing.Image = Me.pctImage.Image
+            ' A copy is shown, as an image read from a stream needs that stream, closed below.
+            Using FSImage As System.Drawing.Image = System.Drawing.Image.FromStream(FS)
+                Me.pctImage.Image = New System.Drawing.Bitmap(FSImage)
+            End Using
             FS.Close()
             FS.Dispose()
+            ' The picture shown before is released.
+            If img IsNot Nothing Then img.Dispose()
         Else
             'イメージの削除
             If Me.pctImage.Image IsNot Nothing Then

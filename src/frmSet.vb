@@ -466,6 +466,7 @@ Public Class frmSet
         ' TrackBar2_Scroll applies the balance live, so cancelling must put the earlier values
         ' back.
         OP_MvBalance = temp_mvbal
+        Call VolumeSet(0)
         Me.Close()
     End Sub
 
@@ -476,7 +477,12 @@ Public Class frmSet
         temp_ForeColor = ColorDialog1.Color
         PictureBox1.BackColor = temp_ForeColor
         lblSample.ForeColor = temp_ForeColor
+        ' The list only shows Custom Color: its change event would load the saved colours over the
+        ' one just picked and a preset's other colour.
+        RemoveHandler ComboBox1.SelectedIndexChanged, AddressOf ComboBox1_SelectedIndexChanged
         ComboBox1.SelectedIndex = 0
+        AddHandler ComboBox1.SelectedIndexChanged, AddressOf ComboBox1_SelectedIndexChanged
+        ColorSampleSet()
     End Sub
 
 
@@ -487,7 +493,10 @@ Public Class frmSet
         lblSample.BackColor = temp_BackColor
         PictureBox2.BackColor = temp_BackColor
         lblSample.BackColor = temp_BackColor
+        RemoveHandler ComboBox1.SelectedIndexChanged, AddressOf ComboBox1_SelectedIndexChanged
         ComboBox1.SelectedIndex = 0
+        AddHandler ComboBox1.SelectedIndexChanged, AddressOf ComboBox1_SelectedIndexChanged
+        ColorSampleSet()
     End Sub
 
     Private Sub ComboBox5_MeasureItem(ByVal sender As Object, ByVal e As System.Windows.Forms.MeasureItemEventArgs) Handles ComboBox5.MeasureItem
@@ -809,7 +818,7 @@ Public Class frmSet
         '「新しいフォルダ」ボタンを表示する
         FolderBrowserDialog1.ShowNewFolderButton = True
         'ダイアログを表示する
-        FolderBrowserDialog1.ShowDialog()
+        If FolderBrowserDialog1.ShowDialog() = DialogResult.Cancel Then Exit Sub
         '選択されたパスを取得する
         Dim myPath As String = FolderBrowserDialog1.SelectedPath
         If myPath = "" Then Exit Sub '選んだ場所にフォルダがない場合は抜ける

@@ -112,7 +112,7 @@ Public Class ListTests
     End Sub
 
     ' An AVI of no frames but its main header: 2 frames of 0.5 s, w x h.
-    Private Shared Function WriteAvi(ByVal p As String, ByVal w As Integer, ByVal h As Integer) As String
+    Friend Shared Function WriteAvi(ByVal p As String, ByVal w As Integer, ByVal h As Integer) As String
         Directory.CreateDirectory(Path.GetDirectoryName(p))
         Using b As New BinaryWriter(File.Create(p))
             b.Write(Text.Encoding.ASCII.GetBytes("RIFF")) : b.Write(4 + 12 + 64)

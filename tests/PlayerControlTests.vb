@@ -143,6 +143,26 @@ Public Class PlayerControlTests
         Assert.True(VBMIDI_Time > time + 100, "the song did not go on after the seek")
     End Sub
 
+    <Fact>
+    Public Sub StopButtonLeavesTheSeekBarDisabled()
+        AddSongs(3, "song")
+        PlaySong(0)
+        Assert.True(f.picSeekBar.Enabled)
+        f.btnStop.PerformClick()
+        Assert.False(f.picSeekBar.Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub LoopMarkerOfAWaveWithAStartButNoEndRunsToTheSongsEnd()
+        ' song.POS beside the WAVE holds its loop start and end in samples: 1 s and none.
+        Directory.CreateDirectory(dir)
+        File.WriteAllBytes(Path.Combine(dir, "song.POS"), BitConverter.GetBytes(22050).Concat(BitConverter.GetBytes(0)).ToArray())
+        AddSongs(4, "song")
+        PlaySong(0)
+        Assert.True(f.picSeekLoop.Visible)
+        Assert.Equal({114, 309}, {f.picSeekLoop.Left, f.picSeekLoop.Width})
+    End Sub
+
     '----- the buttons -----
 
     <Fact>
@@ -226,6 +246,16 @@ Public Class PlayerControlTests
         Assert.Equal(".75", f.lblTimeMin.Text)
     End Sub
 
+    <Fact>
+    Public Sub SongTimeJustUnderAMinuteShowsUnderAMinute()
+        Assert.Equal("00:59", CnvTime(59.6))
+    End Sub
+
+    <Fact>
+    Public Sub TotalTimeJustUnderAnHourShowsUnderAnHour()
+        Assert.Equal("59:59", Module1.CnvTime2(3599.6))
+    End Sub
+
     '----- the play modes at a song's end -----
 
     <Fact>
@@ -273,6 +303,22 @@ Public Class PlayerControlTests
             played.Add(SONGNO)
         Next
         Assert.Equal({0S, 1S, 2S}, played.OrderBy(Function(n) n).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub RandomStartedWithPlayPlaysEachSongOnceARound()
+        AddSongs(2, "a", "b", "c")
+        f.MenuOption5.PerformClick()
+        ' Play makes the song at SONGNO the round's first; Next draws the others.
+        For round As Integer = 1 To 2
+            f.btnPlay.PerformClick()
+            Dim played As New List(Of Short) From {SONGNO}
+            For i As Integer = 1 To 2
+                f.btnNext.PerformClick()
+                played.Add(SONGNO)
+            Next
+            Assert.Equal({0S, 1S, 2S}, played.OrderBy(Function(n) n).ToArray())
+        Next
     End Sub
 
     <Fact>

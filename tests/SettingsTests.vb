@@ -21,6 +21,7 @@ Public Class SettingsTests
     Private ReadOnly savedBalance As Integer = Player().Balance
     Private ReadOnly savedSongNum As Short = OP_ListSongNum
     Private ReadOnly savedMvWindow As Short = OP_MvWindow
+    Private ReadOnly savedColors As Drawing.Color() = {OP_FntColor, OP_BkColor}
     Private ReadOnly savedOldFile As String = OldFileName
     Private ReadOnly savedCompact As Drawing.Point = Compact.Location
     Private ReadOnly savedDir As String = Directory.GetCurrentDirectory()
@@ -62,6 +63,7 @@ Public Class SettingsTests
         Player().Balance = savedBalance
         OP_ListSongNum = savedSongNum
         OP_MvWindow = savedMvWindow
+        OP_FntColor = savedColors(0) : OP_BkColor = savedColors(1)
         f.MenuPlayOp1.Checked = (savedMvWindow = 1)
         OldFileName = savedOldFile
         Compact.Location = savedCompact
@@ -88,6 +90,23 @@ Public Class SettingsTests
                     If dlg.CancelButton IsNot Nothing AndAlso Not TypeOf dlg Is frmSet Then
                         t.Dispose()
                         CType(dlg.CancelButton, Button).PerformClick()
+                        Exit Sub
+                    End If
+                Next
+            End Sub
+        t.Start()
+    End Sub
+
+    ' Answers the next colour dialog with its OK button.
+    Private Sub OkColorDialog()
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick,
+            Sub()
+                For Each dlg As Form In Application.OpenForms
+                    Dim ok As Button = dlg.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text = "OK")
+                    If ok IsNot Nothing AndAlso Not TypeOf dlg Is frmSet Then
+                        t.Dispose()
+                        ok.PerformClick()
                         Exit Sub
                     End If
                 Next
@@ -211,5 +230,36 @@ Public Class SettingsTests
             Assert.True(Compact.TopMost, "compact window not on top")
             restarted.Hide()
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub CancelPutsBackTheMovieVolumeDraggedWhilePlaying()
+        ListTests.WriteAvi(Path.Combine(dir, "clip.avi"), 32, 24)
+        File.WriteAllLines(Path.Combine(dir, "movie.dat"), {"#FORMAT_VERSION 4.06", "WAV," & WriteWave(Path.Combine(dir, "song.wav"), 2) & ",Song,2,1,0,0,clip.avi,0"})
+        SongOpen(Path.Combine(dir, "movie.dat"), 0)
+        Dim volume As Integer = Player().Volume
+        InSettings(5, Sub(dlg)
+                          dlg.TrackBar2.Value = 50
+                          ' As a drag of the bar does.
+                          GetType(TrackBar).GetMethod("OnScroll", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(dlg.TrackBar2, {EventArgs.Empty})
+                          Assert.NotEqual(volume, Player().Volume)
+                          dlg.Button2.PerformClick()
+                      End Sub)
+        Assert.Equal(volume, Player().Volume)
+    End Sub
+
+    <Fact>
+    Public Sub ColourTakenAfterAPresetKeepsThePresetsOtherColour()
+        For Each fore As Boolean In {True, False}
+            OP_FntColor = savedColors(0) : OP_BkColor = savedColors(1)
+            InSettings(1, Sub(dlg)
+                              ' Preset09: black on light blue.
+                              dlg.ComboBox1.SelectedIndex = 9
+                              OkColorDialog()
+                              If fore Then dlg.Button6.PerformClick() Else dlg.Button7.PerformClick()
+                              dlg.Button1.PerformClick()
+                          End Sub)
+            Assert.Equal({Drawing.Color.Black.ToArgb(), Drawing.Color.FromArgb(192, 255, 255).ToArgb()}, {OP_FntColor.ToArgb(), OP_BkColor.ToArgb()})
+        Next
     End Sub
 End Class

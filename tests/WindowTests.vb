@@ -173,4 +173,25 @@ Public Class WindowTests
         Assert.Contains("Tempo 120", lines)
         Assert.Contains("No.0/" & ogg & " (Pri=1)", lines)
     End Sub
+
+    <Fact>
+    Public Sub MovieWindowKeepsItsSizeAt150PercentWithNoMovieLoaded()
+        ' As at start, before any song set the movie size.
+        NOWSONG_MovieX = 0 : NOWSONG_MovieY = 0
+        Dim size As Drawing.Size = movie.Size
+        movie.MenuSize150.PerformClick()
+        Assert.Equal(size, movie.Size)
+    End Sub
+
+    <Fact>
+    Public Sub SmallWindowsHideOnCloseButLetWindowsShutDown()
+        f.MenuHelp3.PerformClick()
+        dbg.MenuClose1.PerformClick()
+        Assert.False(dbg.Visible Or dbg.IsDisposed)
+        For Each w As Form In {dbg, movie, Global.FBPLAY2.My.MyProject.Forms.frmMain2}
+            Dim e As New FormClosingEventArgs(CloseReason.WindowsShutDown, False)
+            GetType(Form).GetMethod("OnFormClosing", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(w, {e})
+            Assert.False(e.Cancel, w.Name)
+        Next
+    End Sub
 End Class
