@@ -693,6 +693,9 @@ out:
         FileGet(fileNo, byteData)
 
         FileClose(fileNo)
+        ' The loop tags count samples; the sample rate is in the identification header, which
+        ' fills the first page alone, at byte 40.
+        Dim hz As Double = BitConverter.ToInt32(byteData, 40)
 
         For i = 0 To 255
             If byteData(i) = Asc("L") Then
@@ -704,7 +707,7 @@ out:
                     Next
                     loopPo0 = sData
                     samplingrate = Val(sData)
-                    temp1 = samplingrate / 44100.0#
+                    temp1 = samplingrate / hz
                 ElseIf byteData(i + 4) = Asc("L") And byteData(i + 10) = Asc("=") Then
                     i += 11
                     sData = ""
@@ -712,7 +715,7 @@ out:
                         If byteData(i + j) > 47 And byteData(i + j) < 58 Then sData += Chr(byteData(i + j))
                     Next
                     loopPo1 = sData
-                    temp2 = (Val(sData) + samplingrate) / 44100.0#
+                    temp2 = (Val(sData) + samplingrate) / hz
                 End If
             End If
         Next

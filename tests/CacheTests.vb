@@ -107,12 +107,12 @@ Public Class CacheTests
         Return wav
     End Function
 
-    ' An OGG file's first bytes as the program reads its loop tags: zeros, then the comments,
-    ' each after its length, the first one's text from byte "at" on.
-    Private Function Ogg(ByVal at As Integer, ParamArray comments As String()) As String
+    ' An OGG file's first bytes as the program reads its loop tags: zeros with the sample rate at
+    ' byte 40, then the comments, each after its length, the first one's text from byte "at" on.
+    Private Function Ogg(ByVal at As Integer, ByVal rate As Integer, ParamArray comments As String()) As String
         Dim file As String = Path.Combine(dir, "tags.ogg")
         Using w As New BinaryWriter(IO.File.Create(file))
-            w.Write(New Byte(at - 5) {})
+            w.Write(New Byte(39) {}) : w.Write(rate) : w.Write(New Byte(at - 49) {})
             For Each c As String In comments
                 w.Write(c.Length) : w.Write(Text.Encoding.ASCII.GetBytes(c))
             Next
@@ -184,7 +184,7 @@ Public Class CacheTests
     <Fact>
     Public Sub OggLoopStartFollowedByACommentOf60CharactersKeepsItsDigits()
         ' The byte after "8820" is the next comment's length, 60 ("<").
-        SongOpen(Ogg(100, "LOOPSTART=8820", "COMMENT=" & New String("x"c, 52), "LOOPLENGTH=176400"), 2)
+        SongOpen(Ogg(100, 44100, "LOOPSTART=8820", "COMMENT=" & New String("x"c, 52), "LOOPLENGTH=176400"), 2)
         Assert.Equal(0.2, SONGDATA(0).SONGSTART, 6)
         Assert.Equal(4.2, SONGDATA(0).SONGEND, 6)
     End Sub
@@ -192,9 +192,16 @@ Public Class CacheTests
     <Fact>
     Public Sub OggLoopStartTagAtByte255IsRead()
         ' LOOPLENGTH from byte 234 on puts LOOPSTART's "L" at byte 255.
-        SongOpen(Ogg(234, "LOOPLENGTH=176400", "LOOPSTART=44100"), 2)
+        SongOpen(Ogg(234, 44100, "LOOPLENGTH=176400", "LOOPSTART=44100"), 2)
         Assert.Equal(1.0, SONGDATA(0).SONGSTART, 6)
         Assert.Equal(4.0, SONGDATA(0).SONGEND, 6)
+    End Sub
+
+    <Fact>
+    Public Sub OggLoopPointsAreTimedAtTheFilesOwnSampleRate()
+        SongOpen(Ogg(100, 48000, "LOOPSTART=48000", "LOOPLENGTH=96000"), 2)
+        Assert.Equal(1.0, SONGDATA(0).SONGSTART, 6)
+        Assert.Equal(3.0, SONGDATA(0).SONGEND, 6)
     End Sub
 
     <Fact>
