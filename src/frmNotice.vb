@@ -120,8 +120,8 @@ Public Class frmNotice
             End If
         End If
 
-        fpc = Screen.GetWorkingArea(Me).Height
-        fpl = Screen.GetWorkingArea(Me).Width
+        fpc = Screen.GetWorkingArea(Me).Bottom
+        fpl = Screen.GetWorkingArea(Me).Right
         Dim sw As Integer = 0
 
         ' The width follows the title, e.g. a 150 px label gives 240, raised to 300; a 250 px
