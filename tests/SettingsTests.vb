@@ -81,32 +81,16 @@ Public Class SettingsTests
         End Using
     End Sub
 
-    ' Answers the next folder dialog with its Cancel button.
-    Private Sub CancelFolderDialog()
+    ' Answers the next dialog shown over 環境設定 by pressing the button that pick finds in it.
+    Private Sub PressInNextDialog(ByVal pick As Func(Of Form, Button))
         Dim t As New Timer With {.Interval = 100}
         AddHandler t.Tick,
             Sub()
                 For Each dlg As Form In Application.OpenForms
-                    If dlg.CancelButton IsNot Nothing AndAlso Not TypeOf dlg Is frmSet Then
+                    Dim button As Button = If(TypeOf dlg Is frmSet, Nothing, pick(dlg))
+                    If button IsNot Nothing Then
                         t.Dispose()
-                        CType(dlg.CancelButton, Button).PerformClick()
-                        Exit Sub
-                    End If
-                Next
-            End Sub
-        t.Start()
-    End Sub
-
-    ' Answers the next colour dialog with its OK button.
-    Private Sub OkColorDialog()
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick,
-            Sub()
-                For Each dlg As Form In Application.OpenForms
-                    Dim ok As Button = dlg.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text = "OK")
-                    If ok IsNot Nothing AndAlso Not TypeOf dlg Is frmSet Then
-                        t.Dispose()
-                        ok.PerformClick()
+                        button.PerformClick()
                         Exit Sub
                     End If
                 Next
@@ -170,7 +154,7 @@ Public Class SettingsTests
                           dlg.pathListBox1.SelectedIndex = 31
                           ' As a click on the row does.
                           dlg.pathPlusBtn.Enabled = True
-                          CancelFolderDialog()
+                          PressInNextDialog(Function(shown) CType(shown.CancelButton, Button))
                           dlg.pathPlusBtn.PerformClick()
                           dlg.Button1.PerformClick()
                       End Sub)
@@ -255,7 +239,8 @@ Public Class SettingsTests
             InSettings(1, Sub(dlg)
                               ' Preset09: black on light blue.
                               dlg.ComboBox1.SelectedIndex = 9
-                              OkColorDialog()
+                              ' Mono's colour dialog has no AcceptButton: its OK is found by its text.
+                              PressInNextDialog(Function(shown) shown.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text = "OK"))
                               If fore Then dlg.Button6.PerformClick() Else dlg.Button7.PerformClick()
                               dlg.Button1.PerformClick()
                           End Sub)
