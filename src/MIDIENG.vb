@@ -22,7 +22,7 @@ Module MIDIENG
 	Private hMid As Integer
 	Private lngMessage As Integer
 	Private bytSysEx As Byte()
-	Private VBMIDI_MAXTRK As Short = CType(48, Short)
+	Private VBMIDI_MAXTRK As Short = 48
 	Public VBMIDI_Flag(VBMIDI_MAXTRK) As Short ' スタートフラグ
 	Public VBMIDI_DataPos(VBMIDI_MAXTRK) As Integer ' データの位置
 	Public VBMIDI_TrkCounter(VBMIDI_MAXTRK) As Long ' トラックカウンタ
@@ -30,7 +30,7 @@ Module MIDIENG
 	Public VBMIDI_TrkStatus(VBMIDI_MAXTRK) As Short
 	Public VBMIDI_RunStat(VBMIDI_MAXTRK) As Byte
 	Public VBMIDI_RPGTLoopPos(VBMIDI_MAXTRK) As Integer
-	Public VBMIDI_OldPos(VBMIDI_MAXTRK) As Integer
+	Public VBMIDI_LoopTrkCounter(VBMIDI_MAXTRK) As Integer
 	Public VBMIDI_LoopTrkFlag(VBMIDI_MAXTRK) As Short ' ループ開始時のフラグ
 	Public VBMIDI_LoopTrkStatus(VBMIDI_MAXTRK) As Short ' ループ開始時の状態
 	Public VBMIDI_LoopRunStat(VBMIDI_MAXTRK) As Byte ' ループ開始時のランニングステータス
@@ -38,7 +38,7 @@ Module MIDIENG
 	Private MIDIDATA As Byte() ' MIDIデータ
 	Public VBMIDI_Counter As Long ' MIDIカウンタ
 	Public VBMIDI_Time As Long ' 演奏時間
-	Public VBMIDI_Status As Short = 0 ' 現在の状態
+	Public VBMIDI_Status As Short = vsSTOP ' 現在の状態
 	Public Const vsSTOP As Short = 0 ' 停止
 	Public Const vsPAUSE As Short = 16 ' 一時停止
 	Public Const vsSEEK As Short = 32 ' 頭出し中
@@ -87,8 +87,8 @@ Module MIDIENG
 		FileOpen(fNo, temp, OpenMode.Binary, OpenAccess.Read, OpenShare.Shared)
 		FileGet(fNo, MIDIDATA)
 		FileClose(fNo)
-		If (MIDIDATA(0) <> CType(&H4D, Byte)) Or (MIDIDATA(1) <> CType(&H54, Byte)) Or _
-		(MIDIDATA(2) <> CType(&H68, Byte)) Or (MIDIDATA(3) <> CType(&H64, Byte)) Then MidiOpen = &HFF : Exit Function
+		If (MIDIDATA(0) <> &H4D) Or (MIDIDATA(1) <> &H54) Or _
+		(MIDIDATA(2) <> &H68) Or (MIDIDATA(3) <> &H64) Then MidiOpen = &HFF : Exit Function
 		MIDI_Filename = temp
 		MIDI_Format = "&h" & HexB(MIDIDATA(8)) & HexB(MIDIDATA(9))
 		MIDI_Track = "&h" & HexB(MIDIDATA(10)) & HexB(MIDIDATA(11))
@@ -97,7 +97,7 @@ Module MIDIENG
 		x = 1
 		For cNo = 1 To MIDI_Track
 L0:
-			If (MIDIDATA(x) = 77 AndAlso (MIDIDATA(x + 1) = CType(&H54, Byte) And MIDIDATA(x + 2) = CType(&H72, Byte) And MIDIDATA(x + 3) = CType(&H6B, Byte))) Then
+			If (MIDIDATA(x) = 77 AndAlso (MIDIDATA(x + 1) = &H54 And MIDIDATA(x + 2) = &H72 And MIDIDATA(x + 3) = &H6B)) Then
 			Else
 				x += 1
 				If x <= UBound(MIDIDATA) - 1 Then GoTo L0
@@ -106,7 +106,7 @@ L0:
 			VBMIDI_TrkStart(cNo) = x
 		Next
 		VBMIDI_PlayFlag = &HFF
-		VBMIDI_Status = 0
+		VBMIDI_Status = vsSTOP
 		MIDI_Title = ""
 		For x = 1 To 16
 			MIDI_CC11(x) = &H7F
@@ -118,7 +118,7 @@ L0:
 L2:
 		FileClose(fNo)
 		VBMIDI_PlayFlag = &HFF
-		VBMIDI_Status = 0
+		VBMIDI_Status = vsSTOP
 		MIDI_Title = ""
 		MidiOpen = &HFF
 	End Function
@@ -133,7 +133,7 @@ L2:
 
 	Function MidiPlay() As Integer
 		Dim i As Integer
-		If VBMIDI_Status <> 0 Then Exit Function
+		If VBMIDI_Status <> vsSTOP Then Exit Function
 		If hMid = 0 Then midiOutOpen(hMid, MIDI_MAPPER, 0, 0, 0) : System.Threading.Thread.Sleep(&H14)
 		For i = 1 To MIDI_Track
 			VBMIDI_DataPos(i) = VBMIDI_TrkStart(i)
@@ -142,7 +142,7 @@ L2:
 			VBMIDI_Flag(i) = 0
 			VBMIDI_RunStat(i) = 0
 			VBMIDI_RPGTLoopPos(i) = VBMIDI_TrkStart(i)
-			VBMIDI_OldPos(i) = 0
+			VBMIDI_LoopTrkCounter(i) = 0
 			VBMIDI_LoopTrkFlag(i) = 0 : VBMIDI_LoopTrkStatus(i) = 0 : VBMIDI_LoopRunStat(i) = 0
 		Next i
 		VBMIDI_Counter = 0
@@ -154,7 +154,7 @@ L2:
 		SeekWaitCounter = 0
 		MIDI_Tempo = 500000
 		MIDI_LoopStart = 1
-		MIDI_DataMode = &H0
+		MIDI_DataMode = vmNone
 		MidiInit()
 		VBMIDI_PlayFlag = 0
 		VBMIDI_Status = vsPLAY
@@ -177,7 +177,7 @@ L2:
 	End Function
 
 	Function MidiStop() As Integer
-		If VBMIDI_Status = 0 OrElse (VBMIDI_PlayFlag = &HFF AndAlso VBMIDI_PauseFlag <> 0) Then Exit Function
+		If VBMIDI_Status = vsSTOP OrElse (VBMIDI_PlayFlag = &HFF AndAlso VBMIDI_PauseFlag <> 0) Then Exit Function
 		VBMIDI_PlayFlag = &HFF
 		VBMIDI_SeekFlag = 0
 		MidiReset()
@@ -194,8 +194,7 @@ L2:
 		Dim I As Short
 
 		For I = 0 To 16 - 1
-			Dim msg As Integer = "&H" & HexB(123) & HexB(&HB0I + CType(I, Byte))
-			midiOutShortMsg(hMid, msg)
+			midiOutShortMsg(hMid, "&H" & HexB(123) & HexB(&HB0 + I))
 		Next
 	End Sub
 
@@ -212,8 +211,8 @@ L2:
 		Dim VBVol As Short
 		Dim tmpLen As Short
 		Dim tmpPtr As IntPtr
-		Dim tmpTempo As Long
-		Dim tmpDtime As Integer
+		Dim counterDiff As Long
+		Dim oldTempo As Integer
 
 		On Error GoTo L3 ' エラーが発生したらMIDIストップ
 
@@ -242,7 +241,7 @@ L2:
 				Else
 					b = MIDIDATA(VBMIDI_DataPos(i))
 					lpb = 0
-					If b < CType(&H80, Byte) Then
+					If b < &H80 Then
 						b = VBMIDI_RunStat(i)
 						lpb = &HFF
 					End If
@@ -384,7 +383,7 @@ L2:
 											Case 65 ' A
 												MIDI_LoopStart = VBMIDI_DataPos(i)
 												For trkNo = 1 To CByte(MIDI_Track) ' 全トラックの位置とカウンタ(A からの差分)を保存
-													VBMIDI_RPGTLoopPos(trkNo) = VBMIDI_DataPos(trkNo) : VBMIDI_OldPos(trkNo) = VBMIDI_TrkCounter(trkNo) - VBMIDI_TrkCounter(i)
+													VBMIDI_RPGTLoopPos(trkNo) = VBMIDI_DataPos(trkNo) : VBMIDI_LoopTrkCounter(trkNo) = VBMIDI_TrkCounter(trkNo) - VBMIDI_TrkCounter(i)
 													VBMIDI_LoopTrkFlag(trkNo) = VBMIDI_Flag(trkNo) : VBMIDI_LoopTrkStatus(trkNo) = VBMIDI_TrkStatus(trkNo) : VBMIDI_LoopRunStat(trkNo) = VBMIDI_RunStat(trkNo)
 												Next
 												VBMIDI_LoopTrkFlag(i) = 0 ' このトラックは A の次のデルタタイムから
@@ -392,7 +391,7 @@ L2:
 												If VBMIDI_LoopFlag = 0 Then
 													MidiReset() ' B と同時刻の後のトラックのノートオフは送られない
 													For trkNo = 1 To CByte(MIDI_Track) ' 全トラックを A の時点に戻す
-														VBMIDI_DataPos(trkNo) = VBMIDI_RPGTLoopPos(trkNo) : VBMIDI_TrkCounter(trkNo) = VBMIDI_OldPos(trkNo)
+														VBMIDI_DataPos(trkNo) = VBMIDI_RPGTLoopPos(trkNo) : VBMIDI_TrkCounter(trkNo) = VBMIDI_LoopTrkCounter(trkNo)
 														VBMIDI_Flag(trkNo) = VBMIDI_LoopTrkFlag(trkNo) : VBMIDI_TrkStatus(trkNo) = VBMIDI_LoopTrkStatus(trkNo) : VBMIDI_RunStat(trkNo) = VBMIDI_LoopRunStat(trkNo)
 													Next
 													VBMIDI_LoopTime = MIDI_SongStart
@@ -410,8 +409,8 @@ L2:
 										If b > MIDI_Track Then MidiStop() : Exit Sub
 									Loop
 								Case &H51
-									tmpDtime = MIDI_Tempo
-									tmpTempo = 0
+									oldTempo = MIDI_Tempo
+									counterDiff = 0
 									EventData(1) = MIDIDATA(VBMIDI_DataPos(i))
 									EventData(2) = MIDIDATA(VBMIDI_DataPos(i) + 1)
 									EventData(3) = MIDIDATA(VBMIDI_DataPos(i) + 2)
@@ -419,10 +418,10 @@ L2:
 									MIDI_Tempo = "&h" & HexB(EventData(1)) & HexB(EventData(2)) & HexB(EventData(3))
 									For b = 1 To MIDI_Track
 										If VBMIDI_TrkCounter(b) > VBMIDI_Counter Then
-											tmpTempo = VBMIDI_TrkCounter(b) - VBMIDI_Counter ' カウンタ差分
-											tmpTempo \= (tmpDtime \ 1000) ' ms への変換
-											tmpTempo *= (MIDI_Tempo \ 1000) ' 新テンポ ms への変換
-											If VBMIDI_TrkCounter(b) > 0 Then VBMIDI_TrkCounter(b) = VBMIDI_TrkCounter(b) - (VBMIDI_TrkCounter(b) - VBMIDI_Counter) + tmpTempo
+											counterDiff = VBMIDI_TrkCounter(b) - VBMIDI_Counter ' カウンタ差分
+											counterDiff \= (oldTempo \ 1000) ' ms への変換
+											counterDiff *= (MIDI_Tempo \ 1000) ' 新テンポ ms への変換
+											If VBMIDI_TrkCounter(b) > 0 Then VBMIDI_TrkCounter(b) = VBMIDI_TrkCounter(b) - (VBMIDI_TrkCounter(b) - VBMIDI_Counter) + counterDiff
 										End If
 									Next
 								Case Else
@@ -474,7 +473,7 @@ L3:     MidiStop()
 		FileOpen(fNo, fname, OpenMode.Binary, OpenAccess.Read, OpenShare.Shared)
 		FileGet(fNo, MIDIDATA)
 		FileClose(fNo)
-		If (MIDIDATA(0) <> CType(&H4D, Byte)) Or (MIDIDATA(1) <> CType(&H54, Byte)) Or (MIDIDATA(2) <> CType(&H68, Byte)) Or (MIDIDATA(3) <> CType(&H64, Byte)) Then MidiTime = &HFF : Exit Function
+		If (MIDIDATA(0) <> &H4D) Or (MIDIDATA(1) <> &H54) Or (MIDIDATA(2) <> &H68) Or (MIDIDATA(3) <> &H64) Then MidiTime = &HFF : Exit Function
 		tmHF = "&h" & HexB(MIDIDATA(8)) & HexB(MIDIDATA(9))
 		tmHZ = "&h" & HexB(MIDIDATA(10)) & HexB(MIDIDATA(11))
 		If tmHZ > VBMIDI_MAXTRK Then MidiTime = &HFF : Exit Function
@@ -482,7 +481,7 @@ L3:     MidiStop()
 		x = 1
 		For i = 1 To tmHZ
 L0:
-			If (MIDIDATA(x) = 77 AndAlso (MIDIDATA(x + 1) = CType(&H54, Byte) And MIDIDATA(x + 2) = CType(&H72, Byte) And MIDIDATA(x + 3) = CType(&H6B, Byte))) Then
+			If (MIDIDATA(x) = 77 AndAlso (MIDIDATA(x + 1) = &H54 And MIDIDATA(x + 2) = &H72 And MIDIDATA(x + 3) = &H6B)) Then
 			Else
 				x += 1
 				If x <= UBound(MIDIDATA) - 1 Then GoTo L0
@@ -567,7 +566,7 @@ L4:     For tekytr = 1 To tmHZ
 								Case 1, 3
 									blHex = "" : tmpDtime = 0
 									For i = 0 To tmHL - 1
-										If MIDIDATA(tmTrNo(tekytr) + i) < CType(&H80, Byte) Or MIDIDATA(tmTrNo(tekytr) + i) > CType(&HA0, Byte) Or tmpDtime <> 0 Then
+										If MIDIDATA(tmTrNo(tekytr) + i) < &H80 Or MIDIDATA(tmTrNo(tekytr) + i) > &HA0 Or tmpDtime <> 0 Then
 											blHex = blHex & Chr(tmpDtime * 256 + MIDIDATA(tmTrNo(tekytr) + i))
 											tmpDtime = 0
 										Else
@@ -609,7 +608,7 @@ L5:
 			Case 0
 				Dim lpc As Integer
 				For lpc = 1 To 16
-					v = CType(MIDI_CC11(lpc), Short) - (&H7F - VBMIDI_Volume)
+					v = MIDI_CC11(lpc) - (&H7F - VBMIDI_Volume)
 					If v < 0 Then v = 0
 					lngMessage = "&H" & HexB(v) & HexB(&HB) & HexB((&HB0 + (lpc - 1)))
 					midiOutShortMsg(hMid, lngMessage)
@@ -698,29 +697,29 @@ L5:
 		For lpc = 1 To 16
 			Select Case VBMIDI_BankMode
 				Case 255 ' No Set
-					lngMessage = "&H" & HexB(0) & HexB(0) & HexB(&HAFI + CType(lpc, Byte)) '' Bank Control
+					lngMessage = "&H" & HexB(0) & HexB(0) & HexB(&HAF + lpc) '' Bank Control
 				Case 1, 2, 3, 4 ' CC00
-					lngMessage = "&H" & HexB(MIDI_CC00(lpc)) & HexB(0) & HexB(&HAFI + CType(lpc, Byte)) '' Bank Control
+					lngMessage = "&H" & HexB(MIDI_CC00(lpc)) & HexB(0) & HexB(&HAF + lpc) '' Bank Control
 				Case 101, 102, 103, 104 ' Do Not Set Warning
-					lngMessage = "&H" & HexB(0) & HexB(0) & HexB(&HAFI + CType(lpc, Byte)) '' Bank Control
+					lngMessage = "&H" & HexB(0) & HexB(0) & HexB(&HAF + lpc) '' Bank Control
 				Case Else '' 0:GS 他
-					lngMessage = "&H" & HexB(MIDI_CC00(lpc)) & HexB(0) & HexB(&HAFI + CType(lpc, Byte)) '' Bank Control
+					lngMessage = "&H" & HexB(MIDI_CC00(lpc)) & HexB(0) & HexB(&HAF + lpc) '' Bank Control
 			End Select
 			midiOutShortMsg(hMid, lngMessage)
 
 			Select Case VBMIDI_BankMode
 				Case 255 ' No Set
-					lngMessage = "&H" & HexB(0) & HexB(32) & HexB(&HAFI + CType(lpc, Byte)) '' Bank Control
+					lngMessage = "&H" & HexB(0) & HexB(32) & HexB(&HAF + lpc) '' Bank Control
 				Case 1, 2, 3, 4 ' CC00
-					lngMessage = "&H" & HexB(VBMIDI_BankMode Mod 100) & HexB(32) & HexB(&HAFI + CType(lpc, Byte)) '' Bank Control
+					lngMessage = "&H" & HexB(VBMIDI_BankMode Mod 100) & HexB(32) & HexB(&HAF + lpc) '' Bank Control
 				Case 101, 102, 103, 104 ' Do Not Set Warning
-					lngMessage = "&H" & HexB(VBMIDI_BankMode Mod 100) & HexB(32) & HexB(&HAFI + CType(lpc, Byte)) '' Bank Control
+					lngMessage = "&H" & HexB(VBMIDI_BankMode Mod 100) & HexB(32) & HexB(&HAF + lpc) '' Bank Control
 				Case Else '' 0:GS 他
-					lngMessage = "&H" & HexB(MIDI_CC32(lpc)) & HexB(32) & HexB(&HAFI + CType(lpc, Byte)) '' Bank Control
+					lngMessage = "&H" & HexB(MIDI_CC32(lpc)) & HexB(32) & HexB(&HAF + lpc) '' Bank Control
 			End Select
 			midiOutShortMsg(hMid, lngMessage)
 
-			lngMessage = "&H" & HexB(MIDI_PC(lpc)) & HexB(&HC0 + CType(lpc, Byte) - 1) ' Program Change
+			lngMessage = "&H" & HexB(MIDI_PC(lpc)) & HexB(&HC0 + lpc - 1) ' Program Change
 			midiOutShortMsg(hMid, lngMessage)
 		Next
 	End Sub
@@ -777,11 +776,11 @@ L5:
 		If VBMIDI_Status = vsSTOP Then Exit Function
 		If (VBMIDI_Status And vsSEEK) = vsSEEK Then Exit Function
 		VBMIDI_Status = VBMIDI_Status Or vsSEEK
-		VBMIDI_SeekFlag = CByte(1)
+		VBMIDI_SeekFlag = 1
 		Dim i As Short
 
 		If (VBMIDI_Time > sTime) Or (sTime < 5000) Then
-			For i = CType(1, Short) To MIDI_Track
+			For i = 1 To MIDI_Track
 				VBMIDI_DataPos(i) = VBMIDI_TrkStart(i)
 				VBMIDI_TrkCounter(i) = 0
 				VBMIDI_TrkStatus(i) = 0

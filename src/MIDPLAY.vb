@@ -154,9 +154,7 @@ MIDI_ErrorCheck:
                 frmMPLAY.MPLAY1.CurrentPosition = frmMPLAY.MPLAY1.CurrentPosition + value
             Case 1
                 '       VBMIDI
-                Dim mCurrentPosition As Double
-                mCurrentPosition = VBMIDI_Time + 5000
-                MidiSeek(mCurrentPosition)
+                MidiSeek(VBMIDI_Time + 5000)
         End Select
     End Sub
     Public Sub MIDI_cmdPrev(ByVal value As Integer)
@@ -190,12 +188,11 @@ MIDI_ErrorCheck:
         End If
         SONGTEMP.SONGTITLE = GetFile(fname)
         SONGTEMP.SONGFLAG = OP_OpenFlag
-        SONGTEMP.SONGMODE = 16
+        SONGTEMP.SONGMODE = MODE_MIDI
         SONGTEMP.SONGTIME = 0
         SONGTEMP.SONGSTART = 0
         SONGTEMP.SONGEND = 0
-        Dim mode As Short
-        MIDI_SetData = mode
+        MIDI_SetData = 0
     End Function
     ''' <summary>
     ''' With the built-in engine, cached songs (SONGFLAG 1 or 2) always get 255, the same as
