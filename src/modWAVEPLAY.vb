@@ -30,7 +30,7 @@ Module modWAVEPLAY
         On Error GoTo ErrL
         fname = NOWSONG.SONGFILE
         Select Case NOWSONG.SONGMODE
-            Case 0
+            Case MODE_WAV
 
                 p1 = InStr(NOWSONG.SONGFILE, "#")
                 If p1 <> 0 Then
@@ -47,7 +47,7 @@ Module modWAVEPLAY
                     Exit Function
                 End If
                 OldWaveFile = NOWSONG.SONGFILE
-            Case 9
+            Case MODE_PCM
 
                 fname = WAVE_EXTEND5(fname)
                 If fname = "" Then GoTo ErrL
@@ -61,8 +61,8 @@ Module modWAVEPLAY
                     Exit Function
                 End If
                 OldWaveFile = NOWSONG.SONGFILE
-            Case 1
-            Case 2
+            Case MODE_WAV2
+            Case MODE_OGG
                 If InStr(StrConv(fname, vbUpperCase), "OGG") = 0 Then WAVE_cmdOpen = 254 : Exit Function
                 If OP_OggEng = 1 Then
                     fname = WAVE_EXTEND2(NOWSONG.SONGFILE, NOWSONG.SONGTIME)
@@ -75,7 +75,7 @@ Module modWAVEPLAY
                     End If
                     OldWaveFile = NOWSONG.SONGFILE
                 End If
-            Case 3
+            Case MODE_DEC
                 fname = WAVE_EXTEND4(NOWSONG.SONGFILE)
                 If fname = "" Then
                     Buf_Delete(NOWSONG.SONGFILE)
@@ -110,7 +110,7 @@ Module modWAVEPLAY
                 End If
         End Select
 
-        If NOWSONG.SONGMODE = 5 Then
+        If NOWSONG.SONGMODE = MODE_MOV Then
             NOWSONG_MovieMode = 1
             With frmMPLAY.MPLAY1
                 .Visible = True
@@ -187,12 +187,12 @@ ErrL245:
     Public Sub WAVE_cmdPause(ByRef i As Int16)
         If i = 0 Then
             frmMPLAY.MPLAY1.Pause()
-            If NOWSONG_MovieMode = 2 And frmMPLAY.MPLAY2.PlayState = 2 Then
+            If NOWSONG_MovieMode = 2 And frmMPLAY.MPLAY2.PlayState = MediaPlayer.MPPlayStateConstants.mpPlaying Then
                 frmMPLAY.MPLAY2.Pause()
             End If
         Else
             frmMPLAY.MPLAY1.Play()
-            If NOWSONG_MovieMode = 2 And frmMPLAY.MPLAY2.PlayState = 1 Then
+            If NOWSONG_MovieMode = 2 And frmMPLAY.MPLAY2.PlayState = MediaPlayer.MPPlayStateConstants.mpPaused Then
                 frmMPLAY.MPLAY2.Play()
             End If
         End If
@@ -239,13 +239,13 @@ ErrL245:
         fext = StrConv(Right(fname, 3), vbUpperCase)
         Select Case fext
             Case "WAV"
-                SONGTEMP.SONGMODE = 0
+                SONGTEMP.SONGMODE = MODE_WAV
             Case "MP3"
-                SONGTEMP.SONGMODE = 1
+                SONGTEMP.SONGMODE = MODE_WAV2
             Case "OGG"
-                SONGTEMP.SONGMODE = 2
+                SONGTEMP.SONGMODE = MODE_OGG
             Case "DEC", "DE2"
-                SONGTEMP.SONGMODE = 3
+                SONGTEMP.SONGMODE = MODE_DEC
         End Select
 
         SONGTEMP.SONGTIME = 0
@@ -253,7 +253,7 @@ ErrL245:
         SONGTEMP.SONGEND = 0
 
         SYS_WAVEMODE = 0
-        If SONGTEMP.SONGMODE = 0 Then
+        If SONGTEMP.SONGMODE = MODE_WAV Then
             samplingrate = WvHzGet(fname)
 
             If Dir(Mid$(fname, 1, Len(fname) - 4) & ".POS") <> "" Then
@@ -262,9 +262,9 @@ ErrL245:
                 FileOpen(h, Mid$(fname, 1, Len(fname) - 4) & ".POS", OpenMode.Binary, OpenAccess.Read)
 
                 FileGet(h, p1)
-                SONGTEMP.SONGSTART = CDbl(p1 / samplingrate)
+                SONGTEMP.SONGSTART = p1 / samplingrate
                 FileGet(h, p1)
-                SONGTEMP.SONGEND = CDbl(p1 / samplingrate)
+                SONGTEMP.SONGEND = p1 / samplingrate
 
                 FileClose(h)
                 SYS_WAVEMODE = 2
@@ -277,15 +277,15 @@ ErrL245:
         End If
 
         Select Case SONGTEMP.SONGMODE
-            Case 0
+            Case MODE_WAV
 
                 retval = WAVE_LoopGet(fname, samplingrate)
                 If retval = 0 Then
                     SONGTEMP.SONGSTART = temp1
                     SONGTEMP.SONGEND = temp2
                 End If
-            Case 1, 5
-            Case 2
+            Case MODE_WAV2, MODE_MOV
+            Case MODE_OGG
                 retval = WAVE_LoopGetOGG(fname)
                 If retval = 0 Then
                     SONGTEMP.SONGSTART = temp1
@@ -337,10 +337,10 @@ ErrL245:
                     ptr += 52
 
                     Data = CInt("&h" & HexConv(Bytes(ptr + 3)) & HexConv(Bytes(ptr + 2)) & HexConv(Bytes(ptr + 1)) & HexConv(Bytes(ptr)))
-                    temp1 = CDbl(Data / hz)
+                    temp1 = Data / hz
                     ptr += 4
                     Data = CInt("&h" & HexConv(Bytes(ptr + 3)) & HexConv(Bytes(ptr + 2)) & HexConv(Bytes(ptr + 1)) & HexConv(Bytes(ptr)))
-                    temp2 = CDbl(Data / hz)
+                    temp2 = Data / hz
                     Exit Do
                 End If
             End If
@@ -395,14 +395,14 @@ Error1:
         End If
 
         If flag = 1 Then
-            If frmMPLAY.MPLAY1.PlayState = 2 Then
+            If frmMPLAY.MPLAY1.PlayState = MediaPlayer.MPPlayStateConstants.mpPlaying Then
                 loopTemp = frmMPLAY.MPLAY1.CurrentPosition
 
                 frmMPLAY.MPLAY1.Stop()
                 frmMPLAY.MPLAY1.Play()
                 frmMPLAY.MPLAY1.CurrentPosition = loopTemp
 
-                If frmMPLAY.MPLAY2.PlayState = 2 Then
+                If frmMPLAY.MPLAY2.PlayState = MediaPlayer.MPPlayStateConstants.mpPlaying Then
                     frmMPLAY.MPLAY2.CurrentPosition = frmMPLAY.MPLAY1.CurrentPosition
                 End If
 
@@ -420,7 +420,7 @@ Error1:
                     frmMPLAY.MPLAY2.CurrentPosition = frmMPLAY.MPLAY1.CurrentPosition
                 End If
 
-                If frmMPLAY.MPLAY1.PlayState = 2 And frmMPLAY.MPLAY2.Duration > frmMPLAY.MPLAY2.CurrentPosition And LOOP_COUNT < 1 Then
+                If frmMPLAY.MPLAY1.PlayState = MediaPlayer.MPPlayStateConstants.mpPlaying And frmMPLAY.MPLAY2.Duration > frmMPLAY.MPLAY2.CurrentPosition And LOOP_COUNT < 1 Then
                     frmMPLAY.MPLAY2.CurrentPosition = frmMPLAY.MPLAY1.CurrentPosition
 
                     frmMPLAY.MPLAY2.Play()
@@ -482,7 +482,7 @@ Error1:
                     LOOP_timeLpCt = 0
                     LOOP_COUNT = 0
                 End If
-                frmMPLAY.MPLAY1.CurrentPosition = CDbl(i)
+                frmMPLAY.MPLAY1.CurrentPosition = i
 
             Case 2
                 frmMPLAY.MPLAY1.CurrentPosition = NOWSONG.SONGSTART + i
@@ -505,7 +505,7 @@ Error1:
             frmMPLAY.MPLAY2.CurrentPosition = frmMPLAY.MPLAY1.CurrentPosition - startPosi
         End If
 
-        If frmMPLAY.MPLAY1.PlayState = 2 And frmMPLAY.MPLAY2.Duration > frmMPLAY.MPLAY2.CurrentPosition And LOOP_COUNT < 1 Then
+        If frmMPLAY.MPLAY1.PlayState = MediaPlayer.MPPlayStateConstants.mpPlaying And frmMPLAY.MPLAY2.Duration > frmMPLAY.MPLAY2.CurrentPosition And LOOP_COUNT < 1 Then
             frmMPLAY.MPLAY2.CurrentPosition = frmMPLAY.MPLAY1.CurrentPosition - startPosi
             frmMPLAY.MPLAY2.Play()
         End If
@@ -612,7 +612,7 @@ out:
         If flag = 0 Then ProgressBarEvent(1)
         opf = New IO.FileStream(Filename, IO.FileMode.Open, IO.FileAccess.Read)
 
-        If ad_st < 0 Or ad_ed < 0 Or ad_st > opf.Length Or CLng(ad_ed) > opf.Length - ad_st Then
+        If ad_st < 0 Or ad_ed < 0 Or ad_st > opf.Length Or ad_ed > opf.Length - ad_st Then
             opf.Close()
             opf.Dispose()
             Return 255
@@ -679,7 +679,7 @@ out:
         Dim byteData(274) As Byte
         Dim i As Integer
         Dim sData As String
-        Dim samplingrate As Integer
+        Dim loopStart As Integer
         Dim j As Integer
         Dim loopPo0 As String, loopPo1 As String
 
@@ -706,8 +706,8 @@ out:
                         If byteData(i + j) > 47 And byteData(i + j) < 58 Then sData += Chr(byteData(i + j))
                     Next
                     loopPo0 = sData
-                    samplingrate = Val(sData)
-                    temp1 = samplingrate / hz
+                    loopStart = Val(sData)
+                    temp1 = loopStart / hz
                 ElseIf byteData(i + 4) = Asc("L") And byteData(i + 10) = Asc("=") Then
                     i += 11
                     sData = ""
@@ -715,7 +715,7 @@ out:
                         If byteData(i + j) > 47 And byteData(i + j) < 58 Then sData += Chr(byteData(i + j))
                     Next
                     loopPo1 = sData
-                    temp2 = (Val(sData) + samplingrate) / hz
+                    temp2 = (Val(sData) + loopStart) / hz
                 End If
             End If
         Next
@@ -780,7 +780,6 @@ ERR_:
         Dim i As Integer
         Dim errflag As Integer
         Dim tstr As String
-        If size = 0 Then size = 0
         dInfo = New System.IO.DriveInfo(Mid$(CACHE_DIR, 1, 1))
         Do
             If dInfo.TotalFreeSpace >= size Then
@@ -1026,16 +1025,16 @@ ERR_:
         End If
     End Function
     Private Function WvHdrCheck(ByVal fname As String) As Integer
-        Dim bytes24(4) As Byte
+        Dim headBytes(4) As Byte
         Dim fileNo As Integer
         fileNo = FreeFile()
 
         FileOpen(fileNo, fname, OpenMode.Binary, OpenAccess.Read, OpenShare.Shared)
-        FileGet(fileNo, bytes24, 1)
+        FileGet(fileNo, headBytes, 1)
         FileClose(fileNo)
 
-        If bytes24(0) <> &H52 Or bytes24(1) <> &H49 _
-            Or bytes24(2) <> &H46 Or bytes24(3) <> &H46 Then
+        If headBytes(0) <> &H52 Or headBytes(1) <> &H49 _
+            Or headBytes(2) <> &H46 Or headBytes(3) <> &H46 Then
             Return 255
         End If
     End Function
@@ -1059,11 +1058,8 @@ ERR_:
                 Exit Do
             End If
         Loop
-        Dim smphz_int As Integer
-
         FileClose(fileNo)
-        smphz_int = smphz
-        WvHzGet = CInt(smphz_int)
+        WvHzGet = smphz
 
     End Function
 
@@ -1245,7 +1241,7 @@ ERR_:
 
         Select Case sMode
 
-            Case 0
+            Case MODE_WAV
                 Lmark = InStr(fname, "#")
                 If Lmark Then '# THRU
                     tempExt = WAVE_EXTEND1(fname)
@@ -1269,10 +1265,10 @@ ERR_:
                     Exit Function
                 End If
 
-            Case 1
+            Case MODE_WAV2
                 WAVE_EXTENDC = 255
                 Exit Function
-            Case 2
+            Case MODE_OGG
                 If InStr(tempExt, "OGG") = 0 Then WAVE_EXTENDC = 255 : Exit Function
                 If OP_OggEng = 1 Then
                     tempExt = WAVE_EXTEND2(fname, sTime)
@@ -1288,7 +1284,7 @@ ERR_:
                     End If
                 End If
 
-            Case 3
+            Case MODE_DEC
                 tempExt = WAVE_EXTEND4(fname)
                 If tempExt = "" Then
                     Buf_Delete(fname)
@@ -1304,7 +1300,7 @@ ERR_:
                     WAVE_EXTENDC = 255
                     Exit Function
                 End If
-            Case 5
+            Case MODE_MOV
                 WAVE_EXTENDC = 255
                 Exit Function
 
