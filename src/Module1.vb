@@ -369,7 +369,7 @@ Module Module1
         ' Returns the drive ("X:") or PathName entry under which fname exists, or "" when none
         ' matches. Prefixes are joined to fname directly, so fname is expected to start with "\".
         Dim name As String
-        Dim PathFileName As String
+        Dim searchedPaths As String
         '   EndMark削除
         cnt = InStr(fname, "#")
         If cnt = 0 Then
@@ -381,7 +381,7 @@ Module Module1
             fname = Mid(fname, 1, cnt - 1)
         End If
 
-        PathFileName = ""
+        searchedPaths = ""
 
         ' flag 1 skips the drive scan and searches only PathName.
         If flag <> 1 Then
@@ -393,10 +393,10 @@ Module Module1
                 ' match wins.
                 name = Chr(65 + cnt) & ":"
                 If GetDriveType(name) = DRIVE_CDROM Then
-                    PathFileName = PathFileName & name & " "
+                    searchedPaths = searchedPaths & name & " "
                     If System.IO.File.Exists(name & fname) Then
                         DriveSearch = Chr(65 + cnt) & ":"
-                        DebugWrite("PATH=" & PathFileName)
+                        DebugWrite("PATH=" & searchedPaths)
                         Exit Function
                     End If
                 End If
@@ -406,16 +406,16 @@ Module Module1
         For cnt = 0 To 31
             ' Entries 0 to 31 are tried in order. An empty entry tests fname on its own.
             name = PathName(cnt)
-            ' PathFileName only collects the searched prefixes for the debug log.
-            PathFileName = PathFileName & PathName(cnt) & " "
+            ' searchedPaths only collects the searched prefixes for the debug log.
+            searchedPaths = searchedPaths & PathName(cnt) & " "
             If System.IO.File.Exists(name & fname) Then
 
                 DriveSearch = PathName(cnt)
-                DebugWrite("PATH=" & PathFileName)
+                DebugWrite("PATH=" & searchedPaths)
                 Exit Function
             End If
         Next cnt
-        DebugWrite("PATH=" & PathFileName)
+        DebugWrite("PATH=" & searchedPaths)
         DriveSearch = ""
     End Function
     ''' <summary>

@@ -80,25 +80,25 @@ Module Module2
 
                     Select Case temp2
                         Case "WAV"
-                            SONGDATA(sp).SONGMODE = 0
+                            SONGDATA(sp).SONGMODE = MODE_WAV
                         Case "WAV2"
-                            SONGDATA(sp).SONGMODE = 1
+                            SONGDATA(sp).SONGMODE = MODE_WAV2
                         Case "OGG"
-                            SONGDATA(sp).SONGMODE = 2
+                            SONGDATA(sp).SONGMODE = MODE_OGG
                         Case "DEC"
-                            SONGDATA(sp).SONGMODE = 3
+                            SONGDATA(sp).SONGMODE = MODE_DEC
                         Case "MOV"
-                            SONGDATA(sp).SONGMODE = 5
+                            SONGDATA(sp).SONGMODE = MODE_MOV
                         Case "WAV3"
-                            SONGDATA(sp).SONGMODE = 9
+                            SONGDATA(sp).SONGMODE = MODE_PCM
                         Case "WAV+"
-                            SONGDATA(sp).SONGMODE = 10
+                            SONGDATA(sp).SONGMODE = MODE_PCM2
                         Case "OGG+"
-                            SONGDATA(sp).SONGMODE = 12
+                            SONGDATA(sp).SONGMODE = MODE_OGG2
                         Case "MIDI"
-                            SONGDATA(sp).SONGMODE = 16
+                            SONGDATA(sp).SONGMODE = MODE_MIDI
                         Case "CD"
-                            SONGDATA(sp).SONGMODE = 32
+                            SONGDATA(sp).SONGMODE = MODE_CD
                         Case Else
                             ' 255 marks an unknown format. Such a line is not kept (see below).
                             SONGDATA(sp).SONGMODE = 255

@@ -8,8 +8,7 @@ Module Module3
 
     Public FadeCt As Short
     ''' <summary>
-    ''' Bit flags combined with Or for the status marks. dm2DATA (16) is also the SONGMODE value for
-    ''' MIDI entries.
+    ''' Bit flags combined with Or for the status marks.
     ''' </summary>
     Public dmFlag As Integer
     Public Const dmNone As Integer = 0
@@ -126,8 +125,7 @@ Module Module3
         frmMain.lblSongTitle.Font = New Font(OP_FontName, frmMain.lblSongTitle.Font.Size, FontStyle.Regular)
         frmMain.lblSongTitle.Text = "[曲データ読込み中 - " & Mid(GetFile(NOWSONG.SONGFILE), InStr(GetFile(NOWSONG.SONGFILE), "\") + 1) & " ]"
 
-        Dim tmp As Integer = (dmFlag And dmLOOP) + (dmFlag And dmREP)
-        frmMain.DisplayMark(tmp)
+        frmMain.DisplayMark((dmFlag And dmLOOP) + (dmFlag And dmREP))
         frmMain.lblLoopTime.Text = ""
         frmMain.lblLoopPrint()
 
@@ -137,7 +135,7 @@ Module Module3
 
         p = 5
         ' FilePathSearch reads trd_dl to choose how to find the drive.
-        trd_dl = CShort(frmMain.DriveListBox.SelectedIndex)
+        trd_dl = frmMain.DriveListBox.SelectedIndex
 
         NOWSONG.SONGFILE = FilePathSearch(NOWSONG.SONGFILE)
 
@@ -145,7 +143,7 @@ Module Module3
         If MaxPath > 0 Then
             ' The 8 characters after the first "/" following "#" are read as hex with a trailing
             ' "&", so they stay a Long. For example, "00010000" is shown as "65,536".
-            frmMain.lblSongTitle.Text = "[曲データ展開中 - " & CStr(Format(Val("&H" & Mid(NOWSONG.SONGFILE, InStr(InStr(NOWSONG.SONGFILE, "#"), NOWSONG.SONGFILE, "/") + 1, 8) & "&"), "#,#")) & "バイト]"
+            frmMain.lblSongTitle.Text = "[曲データ展開中 - " & Format(Val("&H" & Mid(NOWSONG.SONGFILE, InStr(InStr(NOWSONG.SONGFILE, "#"), NOWSONG.SONGFILE, "/") + 1, 8) & "&"), "#,#") & "バイト]"
             frmMain.ProgressBar1.Visible = True
             frmMain.ProgressBar1.Value = 0
             frmMain2.ProgressBar1.Visible = True
@@ -154,13 +152,13 @@ Module Module3
 
         If MaxPath < 1 Then MaxPath = Len(NOWSONG.SONGFILE)
 
-        If File.Exists(Mid(NOWSONG.SONGFILE, 1, CInt(MaxPath))) = False Then
+        If File.Exists(Mid(NOWSONG.SONGFILE, 1, MaxPath)) = False Then
             frmMain.MV_Init()
             ErrWindow("曲データが見つかりません" + opbuf, 1)
             GoTo LABEL02
         End If
 
-        If SONGDATA(SONGNO).SONGMODE = 2 Or SONGDATA(SONGNO).SONGMODE = 3 Then
+        If SONGDATA(SONGNO).SONGMODE = MODE_OGG Or SONGDATA(SONGNO).SONGMODE = MODE_DEC Then
             frmMain.ProgressBar1.Visible = True
             frmMain.ProgressBar1.Value = 0
             frmMain2.ProgressBar1.Visible = True
@@ -178,7 +176,7 @@ Module Module3
         ' Only modes 0-15 and 16 are opened. Any other mode reaches LABEL01 without opening
         ' anything. MIDI codes other than 250 and 255 also continue as success.
         Select Case SONGDATA(SONGNO).SONGMODE 'READY
-            Case 0 To 15 * 1 '0-15(WAVEPLAY)
+            Case 0 To 15 '0-15(WAVEPLAY)
                 dwReturn = WAVE_cmdOpen(LOOP_FLAG)
                 Select Case dwReturn
                     Case 100
@@ -201,7 +199,7 @@ Module Module3
                         GoTo LABEL01
                 End Select
 
-            Case dm2DATA '16                '2DATA MIDI
+            Case MODE_MIDI
                 SYS_MIDIMODE = OP_MidiEng
                 VBMIDI_Interval = OP_MidiEngInt
                 dwReturn = MIDI_cmdOpen(SONGNO)
@@ -291,7 +289,7 @@ LABEL01:
                     Else
                         frmMain.SeekBarEnabled(False)
                     End If
-                Case dm2DATA '16    '2DATA MIDI
+                Case MODE_MIDI
                     frmMain.SeekBarEnabled(True)
             End Select
             frmMain.SeekBarLoopSet()
@@ -305,16 +303,16 @@ LABEL01:
 
                     If InStr(NOWSONG.SONGFILE, "#") <> 0 Then dmFlag2 = dmFlag2 Or dmDAT
 
-                    If NOWSONG.SONGMODE = 10 Or NOWSONG.SONGMODE = 12 Then dmFlag2 = dmFlag2 Or dm2DATA
+                    If NOWSONG.SONGMODE = MODE_PCM2 Or NOWSONG.SONGMODE = MODE_OGG2 Then dmFlag2 = dmFlag2 Or dm2DATA
 
-                    If NOWSONG.SONGMODE = 2 Or NOWSONG.SONGMODE = 12 Then dmFlag2 = dmFlag2 Or dmOGG
+                    If NOWSONG.SONGMODE = MODE_OGG Or NOWSONG.SONGMODE = MODE_OGG2 Then dmFlag2 = dmFlag2 Or dmOGG
 
-                    If NOWSONG.SONGMODE = 3 Then dmFlag2 = dmFlag2 Or dmDEC
+                    If NOWSONG.SONGMODE = MODE_DEC Then dmFlag2 = dmFlag2 Or dmDEC
 
                     dmFlag2 = dmFlag2 Or dmWMP
 
 
-                Case dm2DATA '16
+                Case MODE_MIDI
                     dmFlag2 = dmFlag2 Or dmMIDI
                     Select Case OP_MidiEng
                         Case 0
@@ -327,18 +325,18 @@ LABEL01:
             End Select
 
             Select Case NOWSONG.SONGMODE
-                Case 0, 1, 2, 3
+                Case MODE_WAV, MODE_WAV2, MODE_OGG, MODE_DEC
                     If NOWSONG.SONGMOVIE <> "" Then
                         frmMain.lblLoopTime.Text = "Screen Size: " & CStr(NOWSONG_MovieX) & "x" & CStr(NOWSONG_MovieY)
                         dmFlag2 = dmFlag2 Or dmMOV
                     End If
 
-                Case 5
+                Case MODE_MOV
                     frmMain.lblLoopTime.Text = "Screen Size: " & CStr(NOWSONG_MovieX) & "x" & CStr(NOWSONG_MovieY)
                     dmFlag2 = dmFlag2 Or dmMOV
             End Select
 
-            frmMain.DisplayMark(CInt(dmFlag Or dmFlag2))
+            frmMain.DisplayMark(dmFlag Or dmFlag2)
 
             opbuf = CnvTime(NOWSONG.SONGSTART) & "~" & CnvTime(NOWSONG.SONGEND)
             ' A range of 00:00~00:00 or 00:00~00:01 counts as no loop range and is not shown.
@@ -354,7 +352,7 @@ LABEL01:
             Select Case SONGDATA(SONGNO).SONGMODE
                 Case 0 To 15
                     dwReturn = WAVE_cmdPlay()
-                Case dm2DATA '16
+                Case MODE_MIDI
                     MIDI_LoopSet()
                     dwReturn = MIDI_cmdPlay()
 
@@ -437,7 +435,7 @@ Err:
         Select Case NOWSONG.SONGMODE
             Case 0 To 15 '0-15(WAVEPLAY)
                 WAVE_cmdStop()
-            Case dm2DATA '16    '2DATA MIDI
+            Case MODE_MIDI
                 MIDI_cmdStop()
 
         End Select
@@ -492,16 +490,13 @@ Err:
     ''' The type comes from the last three characters, in any case.
     ''' </summary>
     Public Sub SongOpen(ByVal temp As String, Optional ByVal flag As Integer = 0)
-        Dim sg As String, sg3 As String
+        Dim sg As String
         Dim sg2 As Integer
-        Dim p As String
         sg = temp
         If sg = "" Then Exit Sub
         If flag <> 0 Then Call cmdStop()
 
-        sg3 = VBRight(sg, 3)
-        p = StrConv(sg3, vbUpperCase)
-        Select Case p
+        Select Case StrConv(VBRight(sg, 3), vbUpperCase)
             Case "WAV", "MP3", "OGG", "DEC", "DE2"
                 sg2 = WAVE_SetData(sg)
                 ' 255 means the file was rejected, and the list is left unchanged.
@@ -577,7 +572,7 @@ Err:
 
         ' Only MIDI played by engine 1 takes its volume from MIDI_VolumeSet. Everything else goes
         ' through the player controls.
-        If NOWSONG.SONGMODE = dm2DATA And SYS_MIDIMODE = 1 Then modeflag = 1
+        If NOWSONG.SONGMODE = MODE_MIDI And SYS_MIDIMODE = 1 Then modeflag = 1
 
         Select Case modeflag
             Case 0
@@ -602,7 +597,7 @@ Err:
                 Call VolumeSet2(frmMain.HScrollBar1.Value)
             Case 1
                 Dim d As Short
-                d = CShort(frmMain.HScrollBar1.Value)
+                d = frmMain.HScrollBar1.Value
                 ' The MIDI engine takes 0-127, so the slider is scaled by 1.27. For example, 100
                 ' gives 127 and 50 gives 64. The result is then clamped.
                 d = CShort(d * 1.27)
@@ -647,12 +642,12 @@ Err:
     '----プレイヤー関連----
     Public Sub cmdPause()
         If PlayerState = "STOP" Or PlayerState = "FADE" Then Exit Sub
-        ' No pause while the MIDI status carries the movie bit.
-        If ((VBMIDI_Status And dmMOV) = dmMOV) Then Exit Sub
+        ' No pause while the MIDI engine is seeking.
+        If ((VBMIDI_Status And vsSEEK) = vsSEEK) Then Exit Sub
         Select Case NOWSONG.SONGMODE
             Case 0 To 15 '0-15(WAVEPLAY)
                 WAVE_cmdPause(SYS_PAUSEFLAG)
-            Case dm2DATA '16    '2DATA MIDI
+            Case MODE_MIDI
                 MIDI_cmdPause(SYS_PAUSEFLAG)
         End Select
 
@@ -681,9 +676,9 @@ Err:
         Select Case NOWSONG.SONGMODE
             Case 0 To 15 '0-15(WAVEPLAY)
                 WAVE_cmdPrev(OP_Seek)
-            Case dm2DATA '16    '2DATA MIDI
+            Case MODE_MIDI
                 ' Seeking is disabled for MIDI on engine 1 when OP_SeekMode is 0.
-                If NOWSONG.SONGMODE = dm2DATA And SYS_MIDIMODE = 1 And OP_SeekMode = 0 Then Exit Sub
+                If NOWSONG.SONGMODE = MODE_MIDI And SYS_MIDIMODE = 1 And OP_SeekMode = 0 Then Exit Sub
                 MIDI_cmdPrev(OP_Seek)
         End Select
     End Sub
@@ -693,8 +688,8 @@ Err:
         Select Case NOWSONG.SONGMODE
             Case 0 To 15 '0-15(WAVEPLAY)
                 WAVE_cmdFast(OP_Seek)
-            Case dm2DATA '16    '2DATA MIDI
-                If NOWSONG.SONGMODE = dm2DATA And SYS_MIDIMODE = 1 And OP_SeekMode = 0 Then Exit Sub
+            Case MODE_MIDI
+                If NOWSONG.SONGMODE = MODE_MIDI And SYS_MIDIMODE = 1 And OP_SeekMode = 0 Then Exit Sub
                 MIDI_cmdFast(OP_Seek)
 
         End Select
@@ -738,7 +733,7 @@ Err:
     Public Sub cmdFade()
         If PlayerState = "STOP" Or PlayerState = "PAUSE" Or PlayerState = "FADE" Then Exit Sub
         If SYS_PAUSEFLAG = 255 Then Exit Sub
-        If (VBMIDI_Status And dmMOV) = dmMOV Then Exit Sub
+        If (VBMIDI_Status And vsSEEK) = vsSEEK Then Exit Sub
         frmMain.DisplayMark(dmFlag Or dmFADE)
         ' The fade counter is reset only when the fade timer is not already running.
         If frmMain.Timer2.Enabled = False Then
@@ -826,7 +821,7 @@ Err:
     End Sub
 
     Public Sub ModeSelect(ByVal modeNo As Integer)
-        LOOP_MODE = CShort(modeNo)
+        LOOP_MODE = modeNo
 
         frmMain.DisplayMark(dmFlag)
         If NOWSONG.SONGFILE = "" Then
@@ -839,7 +834,7 @@ Err:
         Select Case NOWSONG.SONGMODE
             Case 0 To 15 '0-15(WAVEPLAY)
                 WAVE_LoopSet(0)
-            Case dm2DATA '16 '2DATA MIDI
+            Case MODE_MIDI
                 MIDI_LoopSet()
         End Select
     End Sub
