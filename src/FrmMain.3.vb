@@ -8,7 +8,6 @@ Partial Public Class frmMain
         Dim nowTime As Double
         Dim nowTime2 As Double
         Dim nowTime3 As Double
-        Dim slideVal As Double
         Dim mpst As Double
         Dim mped As Double
         Dim cnt As Short
@@ -24,7 +23,7 @@ Partial Public Class frmMain
                         nowTime = frmMPLAY.MPLAY1.CurrentPosition - frmMPLAY.MPLAY1.SelectionStart
                 End Select
                 WAVE_Loop(nowTime, LOOP_FLAG)
-            Case 16
+            Case MODE_MIDI
                 If SYS_MIDIMODE = 0 Then
                     nowTime = frmMPLAY.MPLAY1.CurrentPosition
                 ElseIf SYS_MIDIMODE = 1 Then
@@ -51,7 +50,7 @@ Partial Public Class frmMain
                 ' A SONGFADETIME of 0 turns the fade off. Otherwise the fade starts once total
                 ' elapsed time, loops included, passes it.
                 If NOWSONG.SONGFADETIME <> 0 And NOWSONG.SONGFADETIME < (mped - mpst) * LOOP_timeLpCt + nowTime Then FdoutFlag = 1
-            Case 16
+            Case MODE_MIDI
                 Select Case SYS_MIDIMODE
                     Case 0
                         nowTime3 = frmMPLAY.MPLAY1.CurrentPosition
@@ -115,20 +114,17 @@ Partial Public Class frmMain
                         ' Maps the position onto the seek bar range 4 to 414. E.g. SONGTIME 200
                         ' and nowTime 50 give 410 / 200 * 50 + 4 = 106.5. This uses nowTime, not
                         ' the loop-inclusive nowTime3.
-                        slideVal = 410 / NOWSONG.SONGTIME * nowTime + 4
-                        SeekBarSet(slideVal)
+                        SeekBarSet(410 / NOWSONG.SONGTIME * nowTime + 4)
                     End If
-                Case 16
+                Case MODE_MIDI
                     Select Case SYS_MIDIMODE
                         Case 0
                             If frmMPLAY.MPLAY1.PlayState <> MediaPlayer.MPPlayStateConstants.mpStopped Then
-                                slideVal = 410 / NOWSONG.SONGTIME * nowTime + 4
-                                SeekBarSet(slideVal)
+                                SeekBarSet(410 / NOWSONG.SONGTIME * nowTime + 4)
                             End If
                         Case 1
-                            If VBMIDI_Status <> 0 Then
-                                slideVal = 410 / NOWSONG.SONGTIME * nowTime + 4
-                                SeekBarSet(slideVal)
+                            If VBMIDI_Status <> vsSTOP Then
+                                SeekBarSet(410 / NOWSONG.SONGTIME * nowTime + 4)
                             End If
                     End Select
             End Select
@@ -160,7 +156,7 @@ Partial Public Class frmMain
         If lblLoopCt < 1 Then
             ' nowTime is reused here to hold the loop count.
             nowTime = LOOP_COUNT
-            If NOWSONG.SONGMODE = 16 Then
+            If NOWSONG.SONGMODE = MODE_MIDI Then
                 nowTime = VBMIDI_LoopCount
             End If
             ' And binds tighter than Or, so this reads OP_LpCtSet = 100 Or (OP_ModeLoop = 1 And
@@ -197,8 +193,8 @@ Partial Public Class frmMain
         End If
         '----- SONG_END処理 -----
         If (NOWSONG.SONGMODE < 16 And frmMPLAY.MPLAY1.PlayState = MediaPlayer.MPPlayStateConstants.mpStopped) Or _
-            (NOWSONG.SONGMODE = 16 And frmMPLAY.MPLAY1.PlayState = MediaPlayer.MPPlayStateConstants.mpStopped And SYS_MIDIMODE = 0) Or _
-           (NOWSONG.SONGMODE = 16 And VBMIDI_Status = 0 And SYS_MIDIMODE = 1) _
+            (NOWSONG.SONGMODE = MODE_MIDI And frmMPLAY.MPLAY1.PlayState = MediaPlayer.MPPlayStateConstants.mpStopped And SYS_MIDIMODE = 0) Or _
+           (NOWSONG.SONGMODE = MODE_MIDI And VBMIDI_Status = vsSTOP And SYS_MIDIMODE = 1) _
             Then
             ' cmdStop is skipped when the player already reports STOP.
             If PlayerState <> "STOP" Then cmdStop()
@@ -232,15 +228,13 @@ Partial Public Class frmMain
             End Select
         End If
         '----- DATAMARK in MIDI -----
-        If NOWSONG.SONGMODE = 16 And (dmFlag < 65536) And MIDI_DataMode <> 0 Then
-            nowTime = dmFlag
-            nowTime = CLng(nowTime) Or 65536L
-            DisplayMark(CInt(dmFlag Or CLng(nowTime)))
+        If NOWSONG.SONGMODE = MODE_MIDI And (dmFlag < dmMIDIMODE) And MIDI_DataMode <> vmNone Then
+            DisplayMark(dmFlag Or dmMIDIMODE)
         End If
-        ' Bit 32 of VBMIDI_Status marks a MIDI seek in progress. The title comes back only if the
-        ' label still shows the seeking text.
-        If (VBMIDI_Status And 32) = 32 Then
-            lblSongTitle.Text = "Seeking... " & CInt(VBMIDI_SeekCtPer) & "%"
+        ' The vsSEEK bit of VBMIDI_Status marks a MIDI seek in progress. The title comes back only
+        ' if the label still shows the seeking text.
+        If (VBMIDI_Status And vsSEEK) = vsSEEK Then
+            lblSongTitle.Text = "Seeking... " & VBMIDI_SeekCtPer & "%"
         Else
             If Mid(lblSongTitle.Text, 1, 10) = "Seeking..." Then
                 lblSongTitle.Text = SgFile(SgFileFlag)
@@ -439,7 +433,7 @@ Partial Public Class frmMain
     '----------------------------------------------------
     Private Sub Timer2_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer2.Tick
 
-        If NOWSONG.SONGMODE = 16 And SYS_MIDIMODE = 1 Then
+        If NOWSONG.SONGMODE = MODE_MIDI And SYS_MIDIMODE = 1 Then
             Dim dvol As Integer
             dvol = VBMIDI_Volume
             dvol = dvol - 3

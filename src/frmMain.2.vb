@@ -48,7 +48,7 @@ Partial Public Class frmMain
         End If
 
         DebugWrite("FBPLAY Version " & FBP_VER.MAJOR & "." & FBP_VER.MINOR & "." & FBP_VER.BUILD & "." & FBP_VER.REVISON, 0)
-        DebugWrite("VB MIDI ENGINE Version " & Mid(Str(1), 2) & "." & VBRight("00" & Mid(Str(52), 2), 2), 0)
+        DebugWrite("VB MIDI ENGINE Version " & Mid(Str(MIDIENG_VER \ 100), 2) & "." & VBRight("00" & Mid(Str(MIDIENG_VER Mod 100), 2), 2), 0)
         DebugWrite("(C)2001-2008 GARSATRA.", 0)
         DebugWrite("FBPLAY PATH=" & FBP_PATH, 0)
 
@@ -81,7 +81,7 @@ Partial Public Class frmMain
         DebugWrite("CACHE PATH=" & OP_CacheDir, 0)
 
         Call ColorSet() 'カラーデータの読み込みとセット
-        Call DisplayMark(&H1800)
+        Call DisplayMark(dmLOOP Or dmREP)
         Call DispTimeSet()
 
         ' A missing ovdec.dll beside the program turns the Ogg engine off, even if the INI file

@@ -23,7 +23,6 @@ Partial Public Class frmMain
 
         f = FreeFile()
         FileOpen(f, "FBPLAY.IN_", OpenMode.Output, OpenAccess.Write)
-        With f
             PrintLine(f, "#FBPLAY2用設定ファイル070410")
             PrintLine(f, "playmode=" & StrMid(Module1.LOOP_MODE))
             PrintLine(f, "modestop=" & StrMid(Module1.OP_ModeStop))
@@ -133,7 +132,6 @@ Partial Public Class frmMain
                 PrintLine(f, "pass=0")
             End If
 
-        End With
         FileClose(f)
         If Err.Number <> 0 Then Exit Sub
 
@@ -200,14 +198,13 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' Ignored while VBMIDI_Status bit &amp;H20 is set, for a MIDI song when SYS_MIDIMODE is 1 and
+    ''' Ignored while VBMIDI_Status bit vsSEEK is set, for a MIDI song when SYS_MIDIMODE is 1 and
     ''' OP_SeekMode is 0, or while Timer2 runs. Otherwise it hides picSeek1 and, unless PlayerState
     ''' is PAUSE, pauses with flag 0 until MouseUp.
     ''' </summary>
     Private Sub picSeek1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picSeek1.MouseDown
-        Dim PauseFlag As Short
-        If (VBMIDI_Status And &H20S) = &H20S Then Exit Sub
-        If (Module1.NOWSONG.SONGMODE = 16 And Module1.SYS_MIDIMODE = 1 And Module1.OP_SeekMode = 0) = True Then Exit Sub
+        If (VBMIDI_Status And vsSEEK) = vsSEEK Then Exit Sub
+        If (Module1.NOWSONG.SONGMODE = MODE_MIDI And Module1.SYS_MIDIMODE = 1 And Module1.OP_SeekMode = 0) = True Then Exit Sub
         If Timer2.Enabled = True Then Exit Sub
         xx = e.X
         yy = e.Y
@@ -216,11 +213,9 @@ Partial Public Class frmMain
         If PlayerState = "PAUSE" Then Exit Sub
         Select Case Module1.NOWSONG.SONGMODE
             Case 0 To 15
-                PauseFlag = 0
-                WAVE_cmdPause(PauseFlag)
-            Case 16
-                PauseFlag = 0
-                MIDI_cmdPause(PauseFlag)
+                WAVE_cmdPause(0)
+            Case MODE_MIDI
+                MIDI_cmdPause(0)
         End Select
     End Sub
 
@@ -256,8 +251,7 @@ Partial Public Class frmMain
 
     Private Sub picSeek1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picSeek1.MouseUp
         Dim wk As Double
-        Dim PauseFlag As Short
-        If (VBMIDI_Status And &H20S) = &H20S Then Exit Sub
+        If (VBMIDI_Status And vsSEEK) = vsSEEK Then Exit Sub
         If Timer2.Enabled = True Then Exit Sub
         picSeek1.Left = picSeek2.Left
         picSeek1.Visible = True
@@ -274,7 +268,7 @@ Partial Public Class frmMain
                     location = wk
                     WAVE_Seek(location)
                     wk = location
-                Case 16 'MIDI
+                Case MODE_MIDI
                     MIDI_Seek(wk)
             End Select
         End If
@@ -283,21 +277,19 @@ Partial Public Class frmMain
         If PlayerState <> "PAUSE" Then
             Select Case Module1.NOWSONG.SONGMODE
                 Case 0 To 15
-                    PauseFlag = 255
-                    WAVE_cmdPause(PauseFlag)
-                Case 16
-                    PauseFlag = 255
-                    MIDI_cmdPause(PauseFlag)
+                    WAVE_cmdPause(255)
+                Case MODE_MIDI
+                    MIDI_cmdPause(255)
             End Select
         End If
     End Sub
 
     Private Sub picSeekBar_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picSeekBar.MouseDown
         Dim newpos As Double
-        If (VBMIDI_Status And &H20S) = &H20S Then Exit Sub
+        If (VBMIDI_Status And vsSEEK) = vsSEEK Then Exit Sub
         If PlayerState = "STOP" Then Exit Sub
 
-        If (Module1.NOWSONG.SONGMODE = 16 And Module1.SYS_MIDIMODE = 1 And Module1.OP_SeekMode = 0) = True Then Exit Sub
+        If (Module1.NOWSONG.SONGMODE = MODE_MIDI And Module1.SYS_MIDIMODE = 1 And Module1.OP_SeekMode = 0) = True Then Exit Sub
         If Timer2.Enabled = True Then Exit Sub
         Select Case e.Button
             Case Windows.Forms.MouseButtons.Left
@@ -314,7 +306,7 @@ Partial Public Class frmMain
                             location = newpos
                             WAVE_Seek(location)
                             newpos = location
-                        Case 16 'MIDI
+                        Case MODE_MIDI
                             ' A MIDI seek to exactly 0 is ignored, and the handle is left where it
                             ' was.
                             If newpos = 0 Then Exit Sub
@@ -383,7 +375,7 @@ Partial Public Class frmMain
                         picSeekLoop.Left = 4
                         picSeekLoop.Width = 1
                     End If
-                Case 16 'MIDI
+                Case MODE_MIDI
                     If Module1.NOWSONG.SONGSTART = 0 And Module1.NOWSONG.SONGEND = 0 Then
                         sx = 0 : sw = 0
                         picSeekLoop.Visible = False

@@ -208,11 +208,10 @@ Partial Public Class frmMain
     Sub FormChenge()
 
         Dim Height As Integer
-        Dim visibleValue As Boolean = True
 
         If ToolStrip1.Visible = False Then
             ListView1.Top = MenuStrip1.Size.Height
-        ElseIf ToolStrip1.Visible = visibleValue Then
+        ElseIf ToolStrip1.Visible = True Then
             ListView1.Top = MenuStrip1.Size.Height + ToolStrip1.Size.Height + 2
         End If
         ' This is the target Top for Panel2. Menu 24, list 200 and toolbar 25 give 24+202+25 =
@@ -220,8 +219,7 @@ Partial Public Class frmMain
         Height = MenuStrip1.Size.Height
         If ListView1.Visible = True Then Height = Height + ListView1.Size.Height + 2
         If ToolStrip1.Visible = True Then
-            ' The +1 -1 cancels out; a visible toolbar adds exactly its height.
-            Height = Height + ToolStrip1.Size.Height + 1 - 1
+            Height = Height + ToolStrip1.Size.Height
         Else
             Height = Height - 2
         End If
@@ -285,10 +283,10 @@ Partial Public Class frmMain
         If frmDebug.MenuTool3.Checked = True Then DebugWrite("ON - Timer4(Songtitle)", 0)
     End Sub
 
-    Sub Timer5ON(Optional ByVal flag As Integer = 0)
+    Sub Timer5ON(Optional ByVal intervalMs As Integer = 0)
         Timer5.Interval = 10000
-        ' A nonzero flag is taken as the interval in ms; 0 keeps the 10 s default.
-        If flag Then Timer5.Interval = flag
+        ' A nonzero intervalMs is taken as the interval in ms; 0 keeps the 10 s default.
+        If intervalMs Then Timer5.Interval = intervalMs
         TIMER_SET5(True)
     End Sub
 
@@ -345,15 +343,15 @@ Partial Public Class frmMain
         ' Later bits overwrite earlier ones on the same label: MIDI (64) replaces WAVE (1) on
         ' lblMark01, DEC (8) replaces OGG (4), and the MIDI data mode (65536) replaces both on
         ' lblMark03.
-        If (flag And 2) = 2 Then
+        If (flag And dmDAT) = dmDAT Then
             lblMark02.BackColor = OP_FntColor
         End If
-        If (flag And 1) = 1 Then
+        If (flag And dmWAV) = dmWAV Then
             lblMark01.BackColor = OP_FntColor
             lblMark01.Text = "WAVE"
         End If
 
-        If (flag And 64) = 64 Then
+        If (flag And dmMIDI) = dmMIDI Then
             lblMark01.BackColor = OP_FntColor
             lblMark01.Text = "MIDI"
             If OP_MidiEng = 1 Then
@@ -368,49 +366,49 @@ Partial Public Class frmMain
         End If
 
         lblMark03.Text = "---"
-        If (flag And 4) = 4 Then
+        If (flag And dmOGG) = dmOGG Then
             lblMark03.BackColor = OP_FntColor
             lblMark03.Text = "OGG"
         End If
-        If (flag And 8) = 8 Then
+        If (flag And dmDEC) = dmDEC Then
             lblMark03.BackColor = OP_FntColor
             lblMark03.Text = "DEC"
         End If
 
-        If (flag And 65536) = 65536 Then
+        If (flag And dmMIDIMODE) = dmMIDIMODE Then
             If OP_MidiEng = 1 Then
                 lblMark03.BackColor = OP_FntColor
                 Select Case MIDI_DataMode
-                    Case 1
+                    Case vmGM
                         lblMark03.Text = "GM"
                         If VBMIDI_GMtoGS = 1 Then lblMark03.Text = "GM+"
-                    Case 2
+                    Case vmGM2
                         lblMark03.Text = "GM2"
-                    Case 4
+                    Case vmGS
                         lblMark03.Text = "GS"
-                    Case 8
+                    Case vmXG
                         lblMark03.Text = "XG"
-                    Case 16
+                    Case vmSC88
                         lblMark03.Text = "SC88"
                 End Select
             End If
         End If
 
         lblMark04.Text = "MOV"
-        If (flag And 32) = 32 Then
+        If (flag And dmMOV) = dmMOV Then
             lblMark04.BackColor = OP_FntColor
         End If
-        If (flag And 8192) = 8192 Then
+        If (flag And dmWMP) = dmWMP Then
             lblMark05.BackColor = OP_FntColor
             lblMark05.Text = "WMP"
         End If
-        If (flag And 32768) = 32768 Then
+        If (flag And dmVBMIDI) = dmVBMIDI Then
             lblMark05.BackColor = OP_FntColor
             lblMark05.Text = "VBM"
         End If
 
-        If (flag And 1024) = 1024 Then lblMark07.BackColor = OP_FntColor
-        If (flag And 2048) = 2048 Then lblMark08.BackColor = OP_FntColor
+        If (flag And dmFADE) = dmFADE Then lblMark07.BackColor = OP_FntColor
+        If (flag And dmLOOP) = dmLOOP Then lblMark08.BackColor = OP_FntColor
 
         Dim ModeStr As String = ""
         ' LOOP_MODE values outside 0..3 leave the mode label empty.
@@ -534,13 +532,13 @@ Partial Public Class frmMain
             ' Song modes not listed below show as "???".
             dum = "???"
             Select Case SONGDATA(no).SONGMODE
-                Case 0 : dum = "WAVE"
-                Case 1 : dum = "MP3"
-                Case 2 : dum = "OGG"
-                Case 3 : dum = "DEC"
-                Case 5 : dum = "AVI"
-                Case 9 : dum = "WAVE2"
-                Case 16 : dum = "MIDI"
+                Case MODE_WAV : dum = "WAVE"
+                Case MODE_WAV2 : dum = "MP3"
+                Case MODE_OGG : dum = "OGG"
+                Case MODE_DEC : dum = "DEC"
+                Case MODE_MOV : dum = "AVI"
+                Case MODE_PCM : dum = "WAVE2"
+                Case MODE_MIDI : dum = "MIDI"
             End Select
             If flag = 0 Then
                 ListView1.Items(no).SubItems.Add(dum)
@@ -576,13 +574,13 @@ Partial Public Class frmMain
             Select Case SONGDATA(no).SONGMODE
                 ' These modes show "Movie" if a movie file is attached, else "Loop" when SONGFLAG
                 ' is 0. Mode 5 is always "Movie"; other modes stay blank.
-                Case 0, 2, 3, 9, 16
+                Case MODE_WAV, MODE_OGG, MODE_DEC, MODE_PCM, MODE_MIDI
                     If SONGDATA(no).SONGMOVIE <> "" Then
                         dum = "Movie"
                     ElseIf SONGDATA(no).SONGFLAG = 0 Then
                         dum = "Loop"
                     End If
-                Case 5
+                Case MODE_MOV
                     dum = "Movie"
             End Select
             If flag = 0 Then

@@ -292,7 +292,7 @@ DelEnd:
             LST_EDITNO = CShort(ListView1.SelectedItems(P_LOOP).Index)
             ' Tracks with SONGMODE 32, 1 or 5 cannot loop. An error is shown, but the remaining
             ' selected rows are still processed.
-            If SONGDATA(LST_EDITNO).SONGMODE = 32 Or SONGDATA(LST_EDITNO).SONGMODE = 1 Or SONGDATA(LST_EDITNO).SONGMODE = 5 Then
+            If SONGDATA(LST_EDITNO).SONGMODE = MODE_CD Or SONGDATA(LST_EDITNO).SONGMODE = MODE_WAV2 Or SONGDATA(LST_EDITNO).SONGMODE = MODE_MOV Then
                 StatusBar1.Text = "Error! この曲はループ再生できません"
                 Beep()
             Else

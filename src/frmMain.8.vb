@@ -14,7 +14,7 @@ Partial Public Class frmMain
         Dim line As String
         Select Case ListVer
             Case 0
-                ix = CShort(FreeFile())
+                ix = FreeFile()
                 FileOpen(ix, fname, OpenMode.Output)
                 PrintLine(ix, "#FORMAT_VERSION 4.06")
                 PrintLine(ix, "#TITLE " & PL_GAMETITLE)
@@ -73,7 +73,7 @@ Partial Public Class frmMain
                 Next i
                 FileClose(ix)
             Case 1
-                ix = CShort(FreeFile())
+                ix = FreeFile()
                 FileOpen(ix, fname, OpenMode.Output)
                 PrintLine(ix, "#FORMAT_VERSION 3.36")
                 PrintLine(ix, "#TITLE " & PL_GAMETITLE)
@@ -129,7 +129,6 @@ ErrorHandler:
         FileClose(ix)
     End Sub
     Public Function SongLoad() As Short
-        Dim retval As Short
         OpenFileDialog1.CheckFileExists = True
         OpenFileDialog1.DefaultExt = "*.PLW;*.PLM;*.PLC"
         OpenFileDialog1.FileName = ""
@@ -139,7 +138,7 @@ ErrorHandler:
         OpenFileDialog1.ShowDialog(Me)
         Dim fname As String = OpenFileDialog1.FileName
         If fname = "" Then
-            ' 255 means the dialog was cancelled. Otherwise retval keeps its default of 0.
+            ' 255 means the dialog was cancelled; otherwise 0 is returned.
             Return 255
         End If
         LastDir = GetPath(fname)
@@ -157,7 +156,7 @@ ErrorHandler:
         End Select
         ListPlus(SONGMAX)
         RndModeInit()
-        Return retval
+        Return 0
     End Function
 
     Private Sub MenuNew1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuNew1.Click
@@ -173,8 +172,8 @@ ErrorHandler:
         With SONGDATA(SONGMAX)
             .SONGFILE = ""
             .SONGTITLE = "no title"
-            .SONGMODE = 0S
-            .SONGFLAG = 1S
+            .SONGMODE = 0
+            .SONGFLAG = 1
             .SONGSTART = 0
             .SONGEND = 0
             .SONGTIME = 0
@@ -245,7 +244,7 @@ ErrorHandler:
                 If SaveFileDialog1.FilterIndex = 2 Then
                     ListVer = 1
                 End If
-                ListSave(fname, CShort(0), ListVer)
+                ListSave(fname, 0, ListVer)
             End If
         End If
         SaveFileDialog1.Dispose()
@@ -260,7 +259,7 @@ ErrorHandler:
         Handles ListView1.DragDrop
         Dim temp As String = ""
         Dim dataList() As String = CType(e.Data.GetData(DataFormats.FileDrop, False), String())
-        Dim voiceInfo As Short
+        Dim ret As Short
         Dim staus As Integer
 
         For Each temp In dataList
@@ -269,17 +268,17 @@ ErrorHandler:
             Select Case StrConv(VBRight(temp, 3), vbUpperCase)
 
                 Case "WAV", "MP3", "OGG", "DEC", "DE2"
-                    voiceInfo = WAVE_SetData(temp)
+                    ret = WAVE_SetData(temp)
                     ' 255 aborts the rest of the drop. Files already added stay in the list.
-                    If voiceInfo = 255 Then Exit Sub
+                    If ret = 255 Then Exit Sub
                     SONGMAX += 1S
                     ReDim Preserve SONGDATA(SONGMAX)
                     SONGDATA(SONGMAX) = SONGTEMP
                     ListPlus(SONGMAX)
                     RndModeInit()
                 Case "MID"
-                    voiceInfo = MIDI_SetData(temp)
-                    If voiceInfo = 255 Then Exit Sub
+                    ret = MIDI_SetData(temp)
+                    If ret = 255 Then Exit Sub
                     SONGMAX += 1S
                     ReDim Preserve SONGDATA(SONGMAX)
                     SONGDATA(SONGMAX) = SONGTEMP
@@ -302,10 +301,10 @@ ErrorHandler:
                     Else
                         staus = 0
                     End If
-                    voiceInfo = ListLoad(temp, CShort(0), staus)
+                    ret = ListLoad(temp, 0, staus)
                     RndModeInit()
                     ' A successful load makes this path the default name for the next save.
-                    If voiceInfo = 0 Then
+                    If ret = 0 Then
                         OldFileName = temp
                     End If
             End Select
@@ -382,8 +381,8 @@ ErrorHandler:
         index = DrvListState(e.Index) + 2
         ' AUTO (99) and DIR (98) become 101 and 100 and map to images 0 and 1. Drive states 0–4
         ' map to images 2–6.
-        If index = 101S Then index = 0
-        If index = 100S Then index = 1
+        If index = 101 Then index = 0
+        If index = 100 Then index = 1
         icon = New Bitmap(ImageList3.Images(index))
         e.Graphics.DrawImage(icon, e.Bounds.X, e.Bounds.Y)
         ' アイテムが選択されていた時は、ハイライト表示します。
@@ -402,10 +401,10 @@ ErrorHandler:
         Dim i, drv As Integer
         Dim temp As String
         DriveList(0) = "AUTO"
-        DrvListState(0) = 99S
+        DrvListState(0) = 99
         DriveListBox.Items.Add("AUTO")
         DriveList(1) = "DIR"
-        DrvListState(1) = 98S
+        DrvListState(1) = 98
         DriveListBox.Items.Add("Directory")
         ' Slots 0 and 1 hold AUTO and DIR, so drive i goes to slot i + 2.
         For i = 0 To UBound(Environment.GetLogicalDrives())
@@ -414,24 +413,24 @@ ErrorHandler:
             If drv > 1 Then
                 temp = ""
                 Select Case drv
-                    Case 2
+                    Case DRIVE_REMOVABLE
                         temp = "[DISK]"
-                        DrvListState(i + 2) = 0S
-                    Case 0, 3
+                        DrvListState(i + 2) = 0
+                    Case 0, DRIVE_FIXED
                         temp = "[HDD]"
-                        DrvListState(i + 2) = 1S
-                    Case 4
+                        DrvListState(i + 2) = 1
+                    Case DRIVE_REMOTE
                         temp = "[REMOTE]"
-                        DrvListState(i + 2) = 3S
-                    Case 5
+                        DrvListState(i + 2) = 3
+                    Case DRIVE_CDROM
                         temp = "[CD-ROM]"
-                        DrvListState(i + 2) = 2S
-                    Case 6
+                        DrvListState(i + 2) = 2
+                    Case DRIVE_RAMDISK
                         temp = "[RAM DISK]"
-                        DrvListState(i + 2) = 4S
+                        DrvListState(i + 2) = 4
                     Case Else
                         temp = ""
-                        DrvListState(i + 2) = 4S
+                        DrvListState(i + 2) = 4
                 End Select
                 ' Keeps the drive letter and colon, so "C:\" becomes "C:".
                 DriveList(i + 2) = Mid(Environment.GetLogicalDrives()(i), 1, 2)
@@ -456,7 +455,7 @@ ErrorHandler:
     Private Sub Timer7_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer7.Tick
 
         ' Alternates 0, 1, 0 … to animate the playing-song icon.
-        OnpuIndex = CShort((OnpuIndex + 1) Mod 2)
+        OnpuIndex = (OnpuIndex + 1) Mod 2
         ' LST_SelectNo must be a valid row while this timer runs.
         ListView1.Items.Item(LST_SelectNo).StateImageIndex = OnpuIndex
     End Sub

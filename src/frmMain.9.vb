@@ -66,7 +66,7 @@ Partial Public Class frmMain
                 frmMPLAY.MPLAY1.Mute = True
                 frmMPLAY.MPLAY2.Mute = True
                 SYS_MUTE = 1
-                If NOWSONG.SONGMODE = 16 And SYS_MIDIMODE = 1 Then Call VolumeSet(0)
+                If NOWSONG.SONGMODE = MODE_MIDI And SYS_MIDIMODE = 1 Then Call VolumeSet(0)
                 mt = "On"
             Case 1
                 btnMute.ForeColor = Color.FromKnownColor(KnownColor.ControlText)
@@ -76,11 +76,11 @@ Partial Public Class frmMain
                     frmMPLAY.MPLAY2.Mute = False
                 End If
                 SYS_MUTE = 0
-                If NOWSONG.SONGMODE = 16 And SYS_MIDIMODE = 1 Then Call VolumeSet(0)
+                If NOWSONG.SONGMODE = MODE_MIDI And SYS_MIDIMODE = 1 Then Call VolumeSet(0)
                 mt = "Off"
         End Select
         lblSongTitle.Font = New Font(OP_FontName, lblSongTitle.Font.Size, FontStyle.Regular)
-        lblSongTitle.text = "Mute " & mt
+        lblSongTitle.Text = "Mute " & mt
         SgFileFlag += 1
         ' SgFileFlag only alternates 0/1; it picks which SgFile entry the title label shows.
         If SgFileFlag = 2 Then SgFileFlag = 0
@@ -125,8 +125,8 @@ Partial Public Class frmMain
     Private Sub MenuReload2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuReload2.Click
         Dim fn As String = OldFileName
         Dim mat As Integer = MsgBox("現在のリストを消去してもよろしいですか？", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.Critical, "リスト再読込み")
-        ' 7 is the No answer; the list is kept.
-        If mat = 7 Then Exit Sub
+        ' No keeps the list.
+        If mat = MsgBoxResult.No Then Exit Sub
         ListClear()
         Call ListLoad(fn, 1, 0)
         RndModeInit()
@@ -149,7 +149,7 @@ Partial Public Class frmMain
                     MenuItem9.Enabled = True
                     ' Unpack-to-cache only for one selected, non-playing song of mode 1–4, or mode
                     ' 0 with "#" in the file name, with caching on and no unpack running.
-                    If SONGDATA(ListView1.SelectedItems(0).Index).SONGMODE = 0 And InStr(SONGDATA(ListView1.SelectedItems(0).Index).SONGFILE, "#") = 0 Then MenuItem9.Enabled = False
+                    If SONGDATA(ListView1.SelectedItems(0).Index).SONGMODE = MODE_WAV And InStr(SONGDATA(ListView1.SelectedItems(0).Index).SONGFILE, "#") = 0 Then MenuItem9.Enabled = False
                     If SONGDATA(ListView1.SelectedItems(0).Index).SONGMODE > 4 Then MenuItem9.Enabled = False
                     If ListView1.SelectedItems(0).Index = SONGNO Then MenuItem9.Enabled = False
                     If Timer6.Enabled = True Then MenuItem9.Enabled = False
@@ -268,19 +268,19 @@ Partial Public Class frmMain
         ToolStripButton6.Enabled = True
         ' Modes not listed give an empty tag.
         Select Case SONGDATA(LIN).SONGMODE
-            Case 0, 1 : mat = "【WAVE】"
-            Case 2 : mat = "【OGG】"
-            Case 3 : mat = "【DEC】"
-            Case 5 : mat = "【動画】"
-            Case 9 : mat = "【WAVE特殊】"
-            Case 10 : mat = "【WAVE連結】"
-            Case 12 : mat = "【OGG連結】"
-            Case 16 : mat = "【MIDI】"
-            Case 32 : mat = "【CD-DA】"
+            Case MODE_WAV, MODE_WAV2 : mat = "【WAVE】"
+            Case MODE_OGG : mat = "【OGG】"
+            Case MODE_DEC : mat = "【DEC】"
+            Case MODE_MOV : mat = "【動画】"
+            Case MODE_PCM : mat = "【WAVE特殊】"
+            Case MODE_PCM2 : mat = "【WAVE連結】"
+            Case MODE_OGG2 : mat = "【OGG連結】"
+            Case MODE_MIDI : mat = "【MIDI】"
+            Case MODE_CD : mat = "【CD-DA】"
         End Select
         Select Case SONGDATA(LIN).SONGMODE
             ' Joined modes show both file names.
-            Case 10, 12 : StatusBar1.Text = mat & " " & GetFile(SONGDATA(LIN).SONGFILE) & " + " & GetFile(SONGDATA(LIN).SONGMOVIE)
+            Case MODE_PCM2, MODE_OGG2 : StatusBar1.Text = mat & " " & GetFile(SONGDATA(LIN).SONGFILE) & " + " & GetFile(SONGDATA(LIN).SONGMOVIE)
             Case Else : StatusBar1.Text = mat & " " & SONGDATA(LIN).SONGFILE
         End Select
 
@@ -351,7 +351,7 @@ Partial Public Class frmMain
         End Select
         DebugWrite("MIDI_BankMode=" & VBMIDI_BankMode, 0)
         ' Reapplies programs so the new bank takes effect on the song now playing.
-        If NOWSONG.SONGMODE = 16 And SYS_MIDIMODE = 1 Then MIDI_ProgramSet()
+        If NOWSONG.SONGMODE = MODE_MIDI And SYS_MIDIMODE = 1 Then MIDI_ProgramSet()
     End Sub
 
     Private Sub MenuPlayBank254_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuPlayBank254.Click
@@ -378,7 +378,7 @@ Partial Public Class frmMain
         End If
         DebugWrite("MIDI_BankMode=" & VBMIDI_BankMode, 0)
         ' The new bank is applied at once only while a MIDI song plays in MIDI mode 1.
-        If NOWSONG.SONGMODE = 16 And SYS_MIDIMODE = 1 And VBMIDI_BankMode > 0 And VBMIDI_BankMode < 199 Then MIDI_ProgramSet()
+        If NOWSONG.SONGMODE = MODE_MIDI And SYS_MIDIMODE = 1 And VBMIDI_BankMode > 0 And VBMIDI_BankMode < 199 Then MIDI_ProgramSet()
     End Sub
 
     Private Sub MenuPlayOp2_5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuPlayOp2_5.Click
@@ -396,7 +396,7 @@ Partial Public Class frmMain
         ' picSeekBarDraw brings the bar back.
         Dim g As Graphics = picSeekBar.CreateGraphics
         Dim g2 As Graphics = picSeekLoop.CreateGraphics
-        Dim sb As New SolidBrush(Color.FromArgb(255, 255, 255, 255))
+        Dim sb As New SolidBrush(Color.White)
         g.FillRectangle(sb, 4, 4, 412, 11)
         sb.Dispose()
         g2.Clear(SystemColors.Highlight)
@@ -512,7 +512,7 @@ Partial Public Class frmMain
 
     Public Function FileRead(ByVal listno As Short) As Short
 
-        If SONGDATA(listno).SONGMODE = 1 Or SONGDATA(listno).SONGMODE > 4 Then
+        If SONGDATA(listno).SONGMODE = MODE_WAV2 Or SONGDATA(listno).SONGMODE > 4 Then
             FileRead = 255
             Exit Function
         End If

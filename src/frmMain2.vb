@@ -164,10 +164,10 @@ Public Class frmMain2
         ' Delta is 120 per notch, so one notch with 3 scroll lines gives 3. Only the sign is used,
         ' and each event moves the volume by exactly 5. A partial delta such as 40 with 1 line
         ' rounds to 0 and is ignored.
-        Dim loopCount As Integer = CType((e.Delta * SystemInformation.MouseWheelScrollLines / 120), Integer)
+        Dim wheelLines As Integer = CType((e.Delta * SystemInformation.MouseWheelScrollLines / 120), Integer)
         Dim t As Integer = Me.HScrollBar1.Value
 
-        Select Case loopCount
+        Select Case wheelLines
             Case Is > 0
                 t = t + 5
                 ' Clamped before assigning, because setting Value outside the bar's range throws.
