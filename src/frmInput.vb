@@ -24,22 +24,22 @@ Public Class frmInput
         ' Setting SelectedIndex runs ComboBox1_SelectedIndexChanged, which sets cmb1Sel. A mode
         ' not listed leaves no selection and cmb1Sel unset.
         Select Case SONGDATA(LST_EDITNO).SONGMODE
-            Case 0
+            Case MODE_WAV
                 ComboBox1.SelectedIndex = 0
-            Case 1
+            Case MODE_WAV2
                 ComboBox1.SelectedIndex = 1
                 ComboBox2.Enabled = False
-            Case 2
+            Case MODE_OGG
                 ComboBox1.SelectedIndex = 2
-            Case 3
+            Case MODE_DEC
                 ComboBox1.SelectedIndex = 3
-            Case 5
+            Case MODE_MOV
                 ComboBox1.SelectedIndex = 4
-            Case 9
+            Case MODE_PCM
                 ComboBox1.SelectedIndex = 5
-            Case 16
+            Case MODE_MIDI
                 ComboBox1.SelectedIndex = 6
-            Case 32
+            Case MODE_CD
                 ComboBox1.SelectedIndex = 7
                 ComboBox2.Enabled = False
         End Select
@@ -117,7 +117,6 @@ Public Class frmInput
             SetData = 255
         ElseIf InStr(txtFile.Text, ",", CompareMethod.Binary) <> 0 Or InStr(txtFile.Text, ";", CompareMethod.Binary) <> 0 Then
             txtFile.BackColor = System.Drawing.Color.Yellow
-            txtFile.BackColor = System.Drawing.Color.Yellow
             MsgBox("ファイル名の文字列中に、「，」（小文字のカンマ）や「；」（セミコロン）を使わないで下さい", vbCritical, "ファイル名の記述エラー")
             SetData = 255
         ElseIf InStr(txtFadeTime.Text, ",", CompareMethod.Binary) <> 0 Or InStr(txtFadeTime.Text, ";", CompareMethod.Binary) <> 0 Then
@@ -129,19 +128,19 @@ Public Class frmInput
             ' before the loop flag or any other field is stored.
             Select Case cmb1Sel
                 Case "WAVE"
-                    SONGDATA(LST_EDITNO).SONGMODE = 0
+                    SONGDATA(LST_EDITNO).SONGMODE = MODE_WAV
                 Case "MP3"
-                    SONGDATA(LST_EDITNO).SONGMODE = 1
+                    SONGDATA(LST_EDITNO).SONGMODE = MODE_WAV2
                 Case "OGG"
-                    SONGDATA(LST_EDITNO).SONGMODE = 2
+                    SONGDATA(LST_EDITNO).SONGMODE = MODE_OGG
                 Case "DEC"
-                    SONGDATA(LST_EDITNO).SONGMODE = 3
+                    SONGDATA(LST_EDITNO).SONGMODE = MODE_DEC
                 Case "AVI"
-                    SONGDATA(LST_EDITNO).SONGMODE = 5
+                    SONGDATA(LST_EDITNO).SONGMODE = MODE_MOV
                 Case "WAVE2"        '「その他」WAVE
-                    SONGDATA(LST_EDITNO).SONGMODE = 9
+                    SONGDATA(LST_EDITNO).SONGMODE = MODE_PCM
                 Case "MIDI"
-                    SONGDATA(LST_EDITNO).SONGMODE = 16
+                    SONGDATA(LST_EDITNO).SONGMODE = MODE_MIDI
                 Case "NONE"
                     ComboBox1.BackColor = System.Drawing.Color.Yellow
                     MsgBox("無効な音源設定です。リストから適当な音源を指定してください", MsgBoxStyle.OkOnly, "音源設定のエラー")
@@ -157,8 +156,8 @@ Public Class frmInput
                     SONGDATA(LST_EDITNO).SONGFLAG = 1
                     frmMPLAY.MPLAY1.PlayCount = 1
                     ' Zeroing the text here makes the store below write 0 for start and end.
-                    txtStart.Text = CStr(0)
-                    txtEnd.Text = CStr(0)
+                    txtStart.Text = "0"
+                    txtEnd.Text = "0"
                 Case 2
                     SONGDATA(LST_EDITNO).SONGFLAG = 2
                     frmMPLAY.MPLAY1.PlayCount = 1
@@ -167,7 +166,7 @@ Public Class frmInput
             ' Works on the mode just written above. Mode 5 matches neither branch, so its stored
             ' start and end are kept.
             Select Case SONGDATA(LST_EDITNO).SONGMODE
-                Case 0, 2, 3, 9, 10, 12, 16
+                Case MODE_WAV, MODE_OGG, MODE_DEC, MODE_PCM, MODE_PCM2, MODE_OGG2, MODE_MIDI
                     SONGDATA(LST_EDITNO).SONGSTART = Val(txtStart.Text)
                     SONGDATA(LST_EDITNO).SONGEND = Val(txtEnd.Text)
                     Select Case SONGDATA(LST_EDITNO).SONGFLAG
@@ -187,15 +186,15 @@ Public Class frmInput
                         Case 2      '指定範囲
                             ' MIDI with flag 2 keeps the PlayCount of 1 set above and leaves the
                             ' selection range as it is.
-                            If SONGDATA(LST_EDITNO).SONGMODE <> 16 Then
+                            If SONGDATA(LST_EDITNO).SONGMODE <> MODE_MIDI Then
                                 frmMPLAY.MPLAY1.PlayCount = 1
                                 frmMPLAY.MPLAY1.SelectionStart = SONGDATA(LST_EDITNO).SONGSTART
                                 frmMPLAY.MPLAY1.SelectionEnd = SONGDATA(LST_EDITNO).SONGEND
                             End If
                     End Select
-                Case 1, 32
-                    SONGDATA(LST_EDITNO).SONGSTART = CDbl(0)
-                    SONGDATA(LST_EDITNO).SONGEND = CDbl(0)
+                Case MODE_WAV2, MODE_CD
+                    SONGDATA(LST_EDITNO).SONGSTART = 0
+                    SONGDATA(LST_EDITNO).SONGEND = 0
             End Select
 
             ' The title is trimmed only when it differs from the stored one.
@@ -335,8 +334,8 @@ Public Class frmInput
 
 	Private Sub btnLoopGet_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnLoopGet.Click
 		Dim buf, foldername, pathbuf As String
-		Dim drivemax As String
-		Dim drivecnt As Integer
+		Dim spLen As String
+		Dim samplingrate As Integer
 		Dim temp As Integer
         Dim cnt As Integer
         ' Any runtime error during the lookup lands on the same failure message as a 255 result.
@@ -371,18 +370,18 @@ Public Class frmInput
                 'フォルダ指定を進める
                 foldername = StrColGet(pathbuf, ";")
                 pathbuf = StrColCut(pathbuf, ";")
-                drivemax = StrColGet(pathbuf, ";")
+                spLen = StrColGet(pathbuf, ";")
                 pathbuf = StrColCut(pathbuf, ";")
-                If drivemax = "" Then drivemax = CStr(0)
-                buf = foldername & Mid(buf, CInt(Val(CDbl(drivemax) + 1)))
+                If spLen = "" Then spLen = "0"
+                buf = foldername & Mid(buf, CInt(CDbl(spLen) + 1))
             End If
         Loop
 
         If Dir(buf) <> "" Then
             Select Case cmb1Sel
                 Case "WAVE"
-                    drivecnt = WvHzGet(buf)
-                    temp = WAVE_LoopGet(buf, drivecnt)
+                    samplingrate = WvHzGet(buf)
+                    temp = WAVE_LoopGet(buf, samplingrate)
                     If temp <> 255 Then
                         ' The loop points come back in temp1 and temp2. temp only carries the
                         ' status.

@@ -10,7 +10,6 @@ Public Class frmListView
 
     Private Sub frmListView_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        Dim ret As Integer
 
         If OP_FormTopMost = 1 Then Me.TopMost = True
         ' An empty frmString after closing means no list was chosen.
@@ -25,8 +24,7 @@ Public Class frmListView
         ' again.
         If List2Max = 0 Then
 
-            ret = List2ListLoad(ListViewerDir)
-            If ret <> 0 Then
+            If List2ListLoad(ListViewerDir) <> 0 Then
                 Call List2ListLoad(ListViewerDir, 1)
             End If
 
@@ -262,7 +260,7 @@ ErrorHandler:
                   FBP_VER.MAJOR & "." & FBP_VER.MINOR & "." & _
                   FBP_VER.BUILD & "." & FBP_VER.REVISON)
 
-        For i As Integer = 0 To List2Max - 0
+        For i As Integer = 0 To List2Max
             ' WriteLine quotes each field, so Input reads a title or memo with a comma back whole.
             WriteLine(savfn, LViewData(i).TITLE, LViewData(i).FNAME, LViewData(i).MEMO1, _
                       LViewData(i).MEMO2, LViewData(i).MEMO3)
@@ -489,10 +487,10 @@ ErrorHandler:
     End Sub
 
     Private Sub Label1New()
-        Label1.Text = "No Title" & Chr(13) & Chr(10) & _
-                      "No File" & Chr(13) & Chr(10) & _
-                      "MEMO1" & Chr(13) & Chr(10) & _
-                      "MEMO2" & Chr(13) & Chr(10) & _
+        Label1.Text = "No Title" & vbCrLf & _
+                      "No File" & vbCrLf & _
+                      "MEMO1" & vbCrLf & _
+                      "MEMO2" & vbCrLf & _
                       "MEMO3"
     End Sub
 
@@ -509,10 +507,10 @@ ErrorHandler:
         cnt = Val(ListView2.Items(ListView2.SelectedItems(0).Index).Name)
         Button2.Enabled = True
 
-        Label1.Text = LViewData(cnt).TITLE + Chr(13) + Chr(10) + _
-                      LViewData(cnt).FNAME + Chr(13) + Chr(10) + _
-                      LViewData(cnt).MEMO1 + Chr(13) + Chr(10) + _
-                      LViewData(cnt).MEMO2 + Chr(13) + Chr(10) + _
+        Label1.Text = LViewData(cnt).TITLE + vbCrLf + _
+                      LViewData(cnt).FNAME + vbCrLf + _
+                      LViewData(cnt).MEMO1 + vbCrLf + _
+                      LViewData(cnt).MEMO2 + vbCrLf + _
                       LViewData(cnt).MEMO3
 
     End Sub

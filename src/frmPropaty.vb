@@ -30,14 +30,14 @@ Public Class frmPropaty
                 tmp = Mid(tmp, 1, InStr(tmp, "#") - 1)
             End If
             ' Mode 5 fills the video tab instead of the music tab.
-            If NOWSONG.SONGMODE <> 5 Then
+            If NOWSONG.SONGMODE <> MODE_MOV Then
                 Me.lblFilename.Text = tmp
             Else
                 Me.lblMovFile.Text = tmp
             End If
 
             'エンドレスCDアドレス
-            If NOWSONG.SONGMODE <> 5 Then
+            If NOWSONG.SONGMODE <> MODE_MOV Then
                 tmp = GetFile(NOWSONG.SONGFILE)
                 If Mid(tmp, 1, 1) = "\" Then
                     tmp = Mid(tmp, 2)
@@ -52,21 +52,21 @@ Public Class frmPropaty
             'ファイルの種類
             tmp = "（なし）"
             Select Case NOWSONG.SONGMODE
-                Case 0, 1
+                Case MODE_WAV, MODE_WAV2
                     tmp = "WAVEファイル"
-                Case 2
+                Case MODE_OGG
                     tmp = "OGG Vorbisファイル"
-                Case 3
+                Case MODE_DEC
                     tmp = "DEC(ADPCM)ファイル"
-                Case 16
+                Case MODE_MIDI
                     tmp = "MIDIファイル"
             End Select
-            If NOWSONG.SONGMODE <> 5 Then
+            If NOWSONG.SONGMODE <> MODE_MOV Then
                 Me.lblType.Text = tmp
             End If
 
             'ディレクトリ
-            If NOWSONG.SONGMODE <> 5 Then
+            If NOWSONG.SONGMODE <> MODE_MOV Then
                 Me.lblFilePath.Text = GetPath(NOWSONG.SONGFILE)
             Else
                 Me.lblMovPath.Text = GetPath(NOWSONG.SONGFILE)
@@ -88,7 +88,7 @@ Public Class frmPropaty
                 ' No loop text when both start and end are 0.
                 If NOWSONG.SONGSTART = 0 And NOWSONG.SONGEND = 0 Then tmp = ""
             End If
-            If NOWSONG.SONGMODE <> 5 Then
+            If NOWSONG.SONGMODE <> MODE_MOV Then
                 Me.lblPlayTime.Text = CnvTime(NOWSONG.SONGTIME) & tmp
             Else
                 Me.lblMovTime.Text = CnvTime(NOWSONG.SONGTIME) & tmp
@@ -111,7 +111,7 @@ Public Class frmPropaty
                     tmp = Format(lng / 1024, "#,#0.00") & " KB (" & tmp & ")"
                 End If
             End If
-            If NOWSONG.SONGMODE <> 5 Then
+            If NOWSONG.SONGMODE <> MODE_MOV Then
                 Me.lblFileSize.Text = tmp
             Else
                 Me.lblMovFileSize.Text = tmp
@@ -119,7 +119,7 @@ Public Class frmPropaty
             End If
 
             '動画ファイル
-            If NOWSONG.SONGMOVIE <> "" And NOWSONG.SONGMODE < 10 And NOWSONG.SONGMODE <> 5 Then
+            If NOWSONG.SONGMOVIE <> "" And NOWSONG.SONGMODE < 10 And NOWSONG.SONGMODE <> MODE_MOV Then
                 'ファイル名
                 tmp = GetFile(NOWSONG.SONGMOVIE)
                 ' Reached only for modes below 10 other than 5, so mode 16 never shows a video.

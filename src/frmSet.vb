@@ -600,7 +600,6 @@ Public Class frmSet
     Private Sub pathListBox1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles pathListBox1.Click
         pathButtonDel.Enabled = True
         pathPlusBtn.Enabled = True
-        pathPlusBtn.Enabled = True
     End Sub
 
 
@@ -655,9 +654,9 @@ Public Class frmSet
         Dim i As Integer
         Dim Number As Integer
         i = MsgBox("指定したパスをリストから削除します", MsgBoxStyle.OkCancel Or MsgBoxStyle.Exclamation)
-        ' Only OK, which has the value 1, goes on. The slot is emptied rather than removed, which
+        ' Only OK goes on. The slot is emptied rather than removed, which
         ' keeps 32 slots and the row-to-index alignment.
-        If i <> 1 Then Return
+        If i <> MsgBoxResult.Ok Then Return
 
         Number = pathListBox1.SelectedIndex
         tempSet_name(Number) = ""
@@ -829,10 +828,8 @@ Public Class frmSet
     Private Sub TreeView1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TreeView1.KeyDown
         If e.KeyCode = Keys.Enter Then
 
-            Dim ND As New TreeNode
-            ND = TreeView1.SelectedNode
             ' Unlike a mouse click, Enter reopens the page even when it is already shown.
-            PageOpen(ND.Index)
+            PageOpen(TreeView1.SelectedNode.Index)
 
         End If
     End Sub
