@@ -17,10 +17,10 @@ Public Class frmMPLAY
 
         '初期処理
         MPLAY1.ShowControls = False
-        MPLAY1.DisplaySize = 0
+        MPLAY1.DisplaySize = MediaPlayer.MPDisplaySizeConstants.mpDefaultSize
         MPLAY1.Visible = False
         MPLAY2.ShowControls = False
-        MPLAY2.DisplaySize = 0
+        MPLAY2.DisplaySize = MediaPlayer.MPDisplaySizeConstants.mpDefaultSize
         MPLAY2.Visible = False
         MPLAY2.Volume = -9999
 
@@ -198,10 +198,10 @@ Public Class frmMPLAY
         Select Case NOWSONG_MovieMode
             Case 1
                 Select Case MPLAY1.DisplaySize
-                    ' A size of 3 toggles back to a normal window with fit-to-size; any other
+                    ' Full-screen size toggles back to a normal window with fit-to-size; any other
                     ' value maximizes the window and goes full screen. Leaving full screen always
                     ' uses fit-to-size, not the scale chosen in the menu.
-                    Case 3                  'ステートが３なら
+                    Case MediaPlayer.MPDisplaySizeConstants.mpFullScreen 'ステートが３なら
                         Me.WindowState = FormWindowState.Normal
                         MPLAY1.DisplaySize = MediaPlayer.MPDisplaySizeConstants.mpFitToSize
                     Case Else
@@ -210,7 +210,7 @@ Public Class frmMPLAY
                 End Select
             Case 2
                 Select Case MPLAY2.DisplaySize
-                    Case 3                  'ステートが３なら
+                    Case MediaPlayer.MPDisplaySizeConstants.mpFullScreen 'ステートが３なら
                         Me.WindowState = FormWindowState.Normal
                         MPLAY2.DisplaySize = MediaPlayer.MPDisplaySizeConstants.mpFitToSize
                     Case Else

@@ -26,7 +26,7 @@ Public Class frmNotice
                 Me.Opacity = Me.Opacity + 0.05
             Case 10 To 120
                 '表示時間の処理
-                MainCounter = CShort(MainCounter + 1)
+                MainCounter = MainCounter + 1
                 If MainCounter > 120 Then
                     If frmDebug.MenuTool3.Checked Then DebugWrite("Timer11(Notice) sub-C", 0)
                 End If
@@ -66,7 +66,7 @@ Public Class frmNotice
         If NOWSONG.SONGFLAG = 0 Then
             Me.lblSongNo.Text = Me.lblSongNo.Text & "　*LOOP対応"
         End If
-        If NOWSONG.SONGMODE = 5 Or NOWSONG.SONGMOVIE <> "" Then
+        If NOWSONG.SONGMODE = MODE_MOV Or NOWSONG.SONGMOVIE <> "" Then
             Me.lblSongNo.Text = Me.lblSongNo.Text & "　*MOVIE"
         End If
         Me.lblSongName.Text = NOWSONG.SONGTITLE
@@ -126,7 +126,7 @@ Public Class frmNotice
 
         ' The width follows the title, e.g. a 150 px label gives 240, raised to 300; a 250 px
         ' label gives 340. Results of 280 to 299 are kept as they are.
-        sw = CInt(lblSongName.Width + 90)
+        sw = lblSongName.Width + 90
         If sw < 280 Then sw = 300
         If sw > 400 Then sw = 400
         Me.Width = sw
@@ -185,7 +185,7 @@ Public Class frmNotice
         Dim i As Integer
         For i = 0 To ConvName.Length - 1
             If ConvName(i) = StrConv(fname, VbStrConv.Uppercase, 0) Then
-                IDSearch = CShort(i)
+                IDSearch = i
                 Exit Function
             End If
         Next
