@@ -23,6 +23,7 @@ Partial Public Class frmMain
 
         f = FreeFile()
         FileOpen(f, "FBPLAY.IN_", OpenMode.Output, OpenAccess.Write)
+        With f
             PrintLine(f, "#FBPLAY2用設定ファイル070410")
             PrintLine(f, "playmode=" & StrMid(Module1.LOOP_MODE))
             PrintLine(f, "modestop=" & StrMid(Module1.OP_ModeStop))
@@ -132,6 +133,7 @@ Partial Public Class frmMain
                 PrintLine(f, "pass=0")
             End If
 
+        End With
         FileClose(f)
         If Err.Number <> 0 Then Exit Sub
 
